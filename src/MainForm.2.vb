@@ -42,15 +42,15 @@ Partial Public Class MainForm
     ''' </summary>
     Private Function GetSettingsFileName() As String
         Dim sPath As String = System.Windows.Forms.Application.CommonAppDataPath
-        Dim sPath1 As String = sPath.Trim(New Char() {"\"c})
-        ' CommonAppDataPath ends in a per-version folder. Trimming the trailing "\" first makes
+        Dim sPath1 As String = sPath.TrimEnd(New Char() {System.IO.Path.DirectorySeparatorChar})
+        ' CommonAppDataPath ends in a per-version folder. Trimming the trailing separator first makes
         ' LastIndexOf find the separator before that last segment, so the segment is dropped. For
         ' example "C:\ProgramData\A\B\1.0\" becomes "C:\ProgramData\A\B", and the settings file
         ' then sits in that parent folder.
-        sPath = sPath1.Substring(0, sPath1.LastIndexOf("\"c))
+        sPath = sPath1.Substring(0, sPath1.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
         Return System.IO.Path.Combine(sPath, "PicPalSettings.cst")
     End Function
-    Private m_AppSettings As New AppSettings
+    Public m_AppSettings As New AppSettings
 
     ''' <summary>
     ''' InitializeComponent must run first, because SplitContainer3 and the other designer controls

@@ -34,6 +34,12 @@ Partial Public Class MainForm
         ' A new project is started only after the form is visible.
         new_MenuItem_Click(sender, e)
     End Sub
+    ''' <summary>
+    ''' The button checks itself on click, so its checked state says whether the project panel is hidden.
+    ''' </summary>
+    Private Sub hideToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles hideToolStripButton.Click
+        SplitContainer1.Panel1Collapsed = hideToolStripButton.Checked
+    End Sub
     Private Sub Button2_MouseEnter(sender As Object, e As EventArgs) Handles Button2.MouseEnter
         If (Me.chkAutoHide.Checked = True) Then
             SplitContainer4.Panel2Collapsed = False

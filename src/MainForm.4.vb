@@ -221,6 +221,8 @@ Partial Public Class MainForm
         End If
     End Sub
 
+    Private Delegate Sub EnableDisableDelegate(ByVal enable As Boolean)
+
     Private Sub EnableDisableProjectMenu(ByVal enable As Boolean)
         If (Me.InvokeRequired) Then
             ' When called from another thread, the call is re-run on the UI thread through Invoke.
@@ -760,6 +762,22 @@ Partial Public Class MainForm
     Private Function FromFileStr(ByVal txt As String) As String
         Return txt.Replace("^^^", vbLf).Replace("***", vbCr).Replace("!@#", ",")
     End Function
+
+    ''' <summary>
+    ''' Writes one row for each sub-master and note below master. sLevels holds the level fields
+    ''' written so far and sEmpty the commas that close a master row at this depth, so every row has
+    ''' six fields. For example a note under Roof gives "Roof,,,,Hail,This is a photo...".
+    ''' </summary>
+    Private Sub WriteMacroNoteToFile(ByVal master As MasterMacroNote, ByVal file As TextWriter, ByVal sLevels As String, ByVal sEmpty As String)
+        For Each subMaster As MasterMacroNote In master.MacroNotes
+            Dim sSubLevels As String = sLevels & "," & ToFileStr(subMaster.Name)
+            file.WriteLine(sSubLevels & sEmpty.Substring(1))
+            WriteMacroNoteToFile(subMaster, file, sSubLevels, sEmpty.Substring(1))
+        Next
+        For Each note As MacroNote In master.Notes
+            file.WriteLine(sLevels & sEmpty.Substring(2) & "," & ToFileStr(note.NoteName) & "," & ToFileStr(note.Description))
+        Next
+    End Sub
 
     Private Sub btnExportMacros_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportMacros.Click
         Dim dialog As New SaveFileDialog()
