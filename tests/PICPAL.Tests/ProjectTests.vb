@@ -1,0 +1,98 @@
+Imports PICPAL
+
+Public Class ProjectTests
+
+    <Fact>
+    Public Sub NewProjectMakesItsFoldersAndFileTakesTheDefaultsAndHeadsTheRecentList()
+        Dim root As String = App.NewRoot()
+        Dim form As MainForm = App.Open(root, Sub(s) s.DefaultCreateZip = True, "Smith Claim")
+
+        Dim folder As String = Path.Combine(root, "Projects", "Smith Claim")
+        Assert.True(Directory.Exists(Path.Combine(folder, "Files")))
+        Dim saved As Project = Project.LoadFromFile(Path.Combine(folder, "Smith Claim.cpr"))
+        Assert.Equal(folder, saved.ProjectFolder)
+        Assert.Equal(Path.Combine(root, "Output"), saved.OutputFolder)
+        Assert.True(saved.CreateZip)
+        Assert.True(form.chkCreateZip.Checked)
+        Assert.Equal("Smith Claim", form.m_AppSettings.m_Settings.RecentProjects(0).ProjectName)
+        Assert.Equal("1 - Smith Claim", App.MenuItem(form, "recentprojectsmenuitem").DropDownItems(0).Text)
+        Assert.True(form.btnConvert.Enabled)
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub NewProjectRefusesAnEmptyNameAndOneThatExists()
+        Dim root As String = App.NewRoot()
+        Directory.CreateDirectory(Path.Combine(root, "Projects", "Taken"))
+        Dim form As MainForm = App.Open(root)
+        Ui.Answer(Sub(f)
+                      Dim dialog As NewProjectForm = f
+                      dialog.btnOK.PerformClick()
+                      dialog.txtProjectName.Text = "Taken"
+                      dialog.btnOK.PerformClick()
+                      dialog.btnCancel.PerformClick()
+                  End Sub)
+        form.newToolStripButton.PerformClick()
+
+        Assert.Equal({"Please enter a project name.", "A project with the same name already exists. Please enter a different name."}, Ui.Messages)
+        Assert.Null(form.m_CurrentProject)
+        Assert.Empty(form.m_AppSettings.m_Settings.RecentProjects)
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub OpenProjectFromTheRecentList()
+        Dim root As String = App.NewRoot()
+        Dim form As MainForm = App.Open(root, newProject:="First")
+        Ui.Answer(App.NameProject("Second"))
+        form.newToolStripButton.PerformClick()
+        Assert.Equal("Second", form.lblProjectName.Text)
+
+        Ui.Answer(Sub(f)
+                      Dim dialog As RecentProjectsForm = f
+                      dialog.lstProjects.Items(1).Selected = True
+                      dialog.btnOK.PerformClick()
+                  End Sub)
+        form.openToolStripButton.PerformClick()
+
+        Assert.Equal("First", form.lblProjectName.Text)
+        Assert.Equal(Path.Combine(root, "Projects", "First"), form.txtFolder.Text)
+        Assert.Equal("First", form.m_AppSettings.m_Settings.RecentProjects(0).ProjectName)
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub OpenProjectFollowsAFolderThatWasMoved()
+        Dim root As String = App.NewRoot()
+        Dim form As MainForm = App.Open(root, newProject:="Moved")
+        Dim folder As String = Path.Combine(root, "Projects", "Moved")
+        form.txtOutputFolder.Text = Path.Combine(folder, "Out")
+        form.saveToolStripButton.PerformClick()
+        form.closeToolStripButton.PerformClick()
+        Dim moved As String = Path.Combine(root, "Elsewhere")
+        Directory.Move(folder, moved)
+
+        Ui.Answer(Sub(f) CType(f, RecentProjectsForm).btnBrowse.PerformClick(), Ui.Pick(Path.Combine(moved, "Moved.cpr")))
+        form.openToolStripButton.PerformClick()
+
+        Assert.Equal(moved, form.m_CurrentProject.m_Project.ProjectFolder)
+        Assert.Equal(Path.Combine(moved, "Output"), form.txtOutputFolder.Text)
+        Assert.Equal(moved, Project.LoadFromFile(Path.Combine(moved, "Moved.cpr")).ProjectFolder)
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub AProjectThatFailsToLoadLeavesTheRecentList()
+        Dim root As String = App.NewRoot()
+        Dim missing As String = Path.Combine(root, "Gone", "Gone.cpr")
+        Dim form As MainForm = App.Open(root, Sub(s) s.RecentProjects.Add(New ProjectLink With {.ProjectName = "Gone", .ProjectFilePath = missing}))
+        Ui.Answer(Sub(f) CType(f, RecentProjectsForm).btnOK.PerformClick())
+        form.openToolStripButton.PerformClick()
+
+        Assert.Equal("Failed to open project, the project may have been removed from the Projects folder.", Ui.Messages.Single())
+        Assert.Empty(form.m_AppSettings.m_Settings.RecentProjects)
+        Assert.Null(form.m_CurrentProject.m_Project)
+        App.Close(form)
+    End Sub
+
+End Class

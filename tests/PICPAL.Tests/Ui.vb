@@ -1,0 +1,99 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the modal windows that the program opens while a test waits in ShowDialog or
+''' MessageBox.Show. Each window other than a message box takes the next queued answer, or Cancel.
+''' A message box takes the button of the next queued reply, or its first; its text is kept in Messages.
+''' A window still open 20 seconds after it appeared is cancelled, so a test fails instead of hanging.
+''' </summary>
+Friend NotInheritable Class Ui
+    Private Const Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+    <ThreadStatic> Private Shared s_Timer As Timer
+    Private Shared ReadOnly s_Answers As New Queue(Of Action(Of Form))
+    Private Shared ReadOnly s_Replies As New Queue(Of DialogResult)
+    Private Shared ReadOnly s_Seen As New Dictionary(Of Form, Date)
+    Public Shared ReadOnly Messages As New List(Of String)
+    Public Shared ReadOnly Errors As New List(Of Exception)
+
+    ''' <summary>
+    ''' Starts answering on this thread with empty queues.
+    ''' </summary>
+    Public Shared Sub Start()
+        s_Answers.Clear()
+        s_Replies.Clear()
+        Messages.Clear()
+        Errors.Clear()
+        If s_Timer Is Nothing Then
+            AddHandler Application.ThreadException, Sub(s, e) Errors.Add(e.Exception)
+            s_Timer = New Timer With {.Interval = 40}
+            AddHandler s_Timer.Tick, AddressOf Tick
+            s_Timer.Start()
+        End If
+    End Sub
+
+    Public Shared Sub Answer(ParamArray answers As Action(Of Form)())
+        For Each a In answers
+            s_Answers.Enqueue(a)
+        Next
+    End Sub
+
+    Public Shared Sub Reply(ParamArray replies As DialogResult())
+        For Each r In replies
+            s_Replies.Enqueue(r)
+        Next
+    End Sub
+
+    Private Shared Sub Tick(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If Not (f.Visible AndAlso f.Modal) Then Continue For
+            If s_Seen.ContainsKey(f) Then
+                If Date.Now > s_Seen(f).AddSeconds(20) Then
+                    s_Seen(f) = Date.MaxValue.AddDays(-1)
+                    Errors.Add(New TimeoutException("Unanswered window: " & f.Text))
+                    f.DialogResult = DialogResult.Cancel
+                End If
+                Continue For
+            End If
+            s_Seen(f) = Date.Now
+            Dim box As FieldInfo = f.GetType().GetField("msgbox_text", Hidden)
+            If box IsNot Nothing Then
+                Messages.Add(CStr(box.GetValue(f)))
+                Dim reply As String = If(s_Replies.Count > 0, s_Replies.Dequeue().ToString(), Nothing)
+                f.BeginInvoke(Sub()
+                                  Dim buttons As Button() = f.GetType().GetField("buttons", Hidden).GetValue(f)
+                                  buttons.First(Function(b) reply Is Nothing OrElse b.Text = reply).PerformClick()
+                              End Sub)
+            ElseIf s_Answers.Count > 0 Then
+                Dim answer As Action(Of Form) = s_Answers.Dequeue()
+                f.BeginInvoke(Sub() answer(f))
+            Else
+                f.BeginInvoke(Sub() f.DialogResult = DialogResult.Cancel)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Answers an open, save or folder dialog with the given paths.
+    ''' </summary>
+    Public Shared Function Pick(ParamArray paths As String()) As Action(Of Form)
+        Return Sub(f)
+                   Dim dialog As Object = f.GetType().GetField("owner", Hidden).GetValue(f)
+                   If TypeOf dialog Is FolderBrowserDialog Then
+                       CType(GetType(FolderBrowserDialog).GetField("okButton", Hidden).GetValue(dialog), Button).PerformClick()
+                       CType(dialog, FolderBrowserDialog).SelectedPath = paths(0)
+                   Else
+                       Dim names As String = If(paths.Length = 1, paths(0), String.Join(" ", paths.Select(Function(p) """" & p & """")))
+                       CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = names
+                       CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                   End If
+               End Sub
+    End Function
+
+    Public Shared Sub Pump(Optional ms As Integer = 200)
+        Dim until As Date = Date.Now.AddMilliseconds(ms)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop While Date.Now < until
+    End Sub
+End Class
