@@ -159,7 +159,7 @@ Public Class CompanyInfoForm
             ' Trimming the trailing backslash avoids a doubled separator when the subfolder is
             ' appended.
             sDestPath = sDestPath.TrimEnd("\"c)
-            sDestPath = sDestPath & "\ImageFiles"
+            sDestPath = Path.Combine(sDestPath, "ImageFiles")
 
             If Directory.Exists(sDestPath) = False Then
                 Directory.CreateDirectory(sDestPath)
@@ -170,7 +170,7 @@ Public Class CompanyInfoForm
             Dim sDate As String = Date.Now.Ticks.ToString
             ' The tick count keeps copies unique. For example, C:\pics\logo.jpg becomes
             ' ...\ImageFiles\logo_<ticks>.jpg.
-            sDestPath = sDestPath & "\" & sFileName & "_" & sDate & sExt
+            sDestPath = Path.Combine(sDestPath, sFileName & "_" & sDate & sExt)
 
             File.Copy(sSelPath, sDestPath)
 

@@ -221,11 +221,11 @@ Public Class ConvertForm
                 End If
                 fileItem = lst_ListofItems(i)
                 UpdateLog(fileItem.sSourceFileName & vbCrLf, "Processing Pictures")
-                If ProcessImage(sSource & fileItem.sSourceFileName, sTarget & "\" & fileItem.sTargetFileName, m_cOptions.c_Resize, fileItem.sDescription) Then
+                If ProcessImage(sSource & fileItem.sSourceFileName, IO.Path.Combine(sTarget, fileItem.sTargetFileName), m_cOptions.c_Resize, fileItem.sDescription) Then
                     ' Target names must be unique: a repeated name makes Add throw, and the whole
                     ' run ends in the Catch below. Only successful files are kept, so the zip and
                     ' PDF hold just those.
-                    dicTargetFiles.Add(sTarget & "\" & fileItem.sTargetFileName, fileItem.sDescription)
+                    dicTargetFiles.Add(IO.Path.Combine(sTarget, fileItem.sTargetFileName), fileItem.sDescription)
                     nSuccessful = nSuccessful + 1
                 Else
                     nFailed = nFailed + 1

@@ -530,12 +530,12 @@ DragDropEffects.Move)
                 sFolder = sFolder.Replace(strField.ToString, " ")
             Next
             Dim ncnt2 As Integer = 0
-            opt.s_TargetFolder = txtOutputFolder.Text & "\" & sFolder
+            opt.s_TargetFolder = Path.Combine(txtOutputFolder.Text, sFolder)
             ' An existing folder is never reused: "Name" becomes "Name(1)", then "Name(2)", until
             ' the path is free.
             While Directory.Exists(opt.s_TargetFolder)
                 ncnt2 = ncnt2 + 1
-                opt.s_TargetFolder = txtOutputFolder.Text & "\" & sFolder & "(" & ncnt2.ToString & ")"
+                opt.s_TargetFolder = Path.Combine(txtOutputFolder.Text, sFolder & "(" & ncnt2.ToString & ")")
             End While
 
             ' Index 0 is the "None" entry that RefreshCombo always adds first, so it means no

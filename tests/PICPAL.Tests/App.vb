@@ -33,7 +33,7 @@ Friend Module App
 
     Public Function Show(Optional newProject As String = Nothing) As MainForm
         Ui.Start()
-        If newProject IsNot Nothing Then Ui.Answer(NameProject(newProject))
+        Ui.Answer(If(newProject Is Nothing, Ui.Cancel, NameProject(newProject)))
         Dim form As New MainForm()
         form.Show()
         Ui.Pump()

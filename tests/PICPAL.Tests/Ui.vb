@@ -2,8 +2,9 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Drives the modal windows that the program opens while a test waits in ShowDialog or
-''' MessageBox.Show. Each window other than a message box takes the next queued answer, or Cancel.
-''' A message box takes the button of the next queued reply, or its first; its text is kept in Messages.
+''' MessageBox.Show. A progress window that closes itself is left alone; any other window takes the
+''' next queued answer. A message box takes the button of the next queued reply, or its first; its
+''' text is kept in Messages.
 ''' A window still open 20 seconds after it appeared is cancelled, so a test fails instead of hanging.
 ''' </summary>
 Friend NotInheritable Class Ui
@@ -55,6 +56,7 @@ Friend NotInheritable Class Ui
                 Continue For
             End If
             s_Seen(f) = Date.Now
+            If TypeOf f Is PICPAL.ImportFilesForm OrElse TypeOf f Is PICPAL.CreateThumbnailsform Then Continue For
             Dim box As FieldInfo = f.GetType().GetField("msgbox_text", Hidden)
             If box IsNot Nothing Then
                 Messages.Add(CStr(box.GetValue(f)))
@@ -66,8 +68,6 @@ Friend NotInheritable Class Ui
             ElseIf s_Answers.Count > 0 Then
                 Dim answer As Action(Of Form) = s_Answers.Dequeue()
                 f.BeginInvoke(Sub() answer(f))
-            Else
-                f.BeginInvoke(Sub() f.DialogResult = DialogResult.Cancel)
             End If
         Next
     End Sub
@@ -88,6 +88,25 @@ Friend NotInheritable Class Ui
                    End If
                End Sub
     End Function
+
+    ''' <summary>
+    ''' Waits for the window's work to end, shown by its Cancel button turning into Close, then clicks it.
+    ''' </summary>
+    Public Shared Function CloseWhenDone() As Action(Of Form)
+        Return Sub(f)
+                   Dim button As Button = f.Controls.Find("btnCancel", True)(0)
+                   Dim poll As New Timer With {.Interval = 50}
+                   AddHandler poll.Tick, Sub()
+                                             If button.Text = "Close" Then
+                                                 poll.Dispose()
+                                                 button.PerformClick()
+                                             End If
+                                         End Sub
+                   poll.Start()
+               End Sub
+    End Function
+
+    Public Shared ReadOnly Cancel As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Cancel
 
     Public Shared Sub Pump(Optional ms As Integer = 200)
         Dim until As Date = Date.Now.AddMilliseconds(ms)
