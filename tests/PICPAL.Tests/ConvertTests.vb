@@ -23,49 +23,71 @@ Public Class ConvertTests
     End Sub
 
     ''' <summary>
-    ''' Five photos, resized to 640 x 480 and renamed with the size, captioned, zipped and laid out
-    ''' four a page with a company and its logo.
+    ''' Imports five 1600 x 1200 photos with descriptions into a new project for John Smith of 12 Oak St,
+    ''' lets setUp choose the options and converts them. Returns the target folder.
     ''' </summary>
-    <Fact>
-    Public Sub ConvertWritesResizedRenamedPhotosAZipAndAPdf()
+    Private Function Convert(setUp As Action(Of MainForm), Optional company As CompanyInfo = Nothing) As String
         Dim root As String = App.NewRoot()
-        Dim camera As String = Path.Combine(root, "Camera")
-        Dim logo As String = Photos.Make(root, "logo.jpg", 200, 100)
-        Dim company As New CompanyInfo With {.ShortCode = "ACME", .CompanyName = "Acme Adjusters", .Information = "1 Main St", .ImageName = logo}
-        Dim form As MainForm = App.Open(root, Sub(s) s.Companies.Add(company), "Convert")
-        Ui.Answer(Ui.Pick(Enumerable.Range(1, 5).Select(Function(i) Photos.Make(camera, "p" & i & ".jpg")).ToArray()))
+        Dim form As MainForm = App.Open(root, Sub(s) If company IsNot Nothing Then s.Companies.Add(company), "Convert")
+        Ui.Answer(Ui.Pick(Enumerable.Range(1, 5).Select(Function(i) Photos.Make(Path.Combine(root, "Camera"), "p" & i & ".jpg")).ToArray()))
         form.btnAddFiles.PerformClick()
         For Each row As DataGridViewRow In form.dgImages.Rows
             row.Cells(3).Value = "Hail damage on slope " & row.Index
         Next
-        form.chkSize1.Checked = True
-        form.chkRename.Checked = True
-        form.txtReName.Text = "Claim"
-        form.chkAddImageSize.Checked = True
-        form.chkCreateZip.Checked = True
-        form.chkPDF.Checked = True
-        form.cmbNumPics.SelectedIndex = 3
-        form.cmbCompanyList.SelectedIndex = 1
         form.txtFirstName.Text = "John"
         form.txtLastName.Text = "Smith"
         form.txtAddress.Text = "12 Oak St"
-        form.txtClaimNumber.Text = "C-77"
+        setUp(form)
         Ui.Answer(Ui.CloseWhenDone())
         form.btnConvert.PerformClick()
+        App.Close(form)
+        Return Path.Combine(root, "Output", "Smith, John - 12 Oak St")
+    End Function
 
-        Dim target As String = Path.Combine(root, "Output", "Smith, John - 12 Oak St")
+    <Fact>
+    Public Sub ConvertResizesAndRenamesWithTheSize()
+        Dim target As String = Convert(Sub(form)
+                                           form.chkSize1.Checked = True
+                                           form.chkRename.Checked = True
+                                           form.txtReName.Text = "Claim"
+                                           form.chkAddImageSize.Checked = True
+                                       End Sub)
+
         Dim processed As String() = Directory.GetFiles(Path.Combine(target, "Processed")).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n).ToArray()
         Assert.Equal(Enumerable.Range(1, 5).Select(Function(i) "Claim_640x480 (" & i & ").JPG"), processed)
         Using photo As Image = Image.FromFile(Path.Combine(target, "Processed", processed(0)))
             Assert.Equal(New Size(640, 480), photo.Size)
         End Using
+        Assert.Equal({"Processed"}, Directory.GetFileSystemEntries(target).Select(AddressOf Path.GetFileName))
+    End Sub
+
+    <Fact>
+    Public Sub ConvertZipsTheProcessedPhotos()
+        Dim target As String = Convert(Sub(form) form.chkCreateZip.Checked = True)
+
         Using zip As New ZipFile(Path.Combine(target, "Smith, John - 12 Oak St.zip"))
-            Assert.Equal(processed, zip.Cast(Of ZipEntry).Select(Function(e) e.Name).OrderBy(Function(n) n))
+            Assert.Equal({"p1.JPG", "p2.JPG", "p3.JPG", "p4.JPG", "p5.JPG"}, zip.Cast(Of ZipEntry).Select(Function(e) e.Name).OrderBy(Function(n) n))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConvertWritesAPdfFourPhotosAPageWithTheCompany()
+        Dim root As String = App.NewRoot()
+        Dim logo As String = Photos.Make(root, "logo.jpg", 200, 100)
+        Dim company As New CompanyInfo With {.ShortCode = "ACME", .CompanyName = "Acme Adjusters", .Information = "1 Main St", .ImageName = logo}
+        Dim target As String = Convert(Sub(form)
+                                           form.chkPDF.Checked = True
+                                           form.cmbNumPics.SelectedIndex = 3
+                                           form.cmbCompanyList.SelectedIndex = 1
+                                           form.txtClaimNumber.Text = "C-77"
+                                       End Sub, company)
+
         Dim pdf As String = Path.Combine(target, "Smith, John - 12 Oak St.pdf")
         Assert.Equal(2, PdfReader.Open(pdf, PdfDocumentOpenMode.Import).PageCount)
-        Assert.Contains("/FontFile2", File.ReadAllText(pdf))
-        App.Close(form)
+        Dim text As String = File.ReadAllText(pdf)
+        Assert.Contains("/FontFile2", text)
+        ' The five photos and the logo, which PDFsharp keeps once for both pages.
+        Assert.Equal(6, System.Text.RegularExpressions.Regex.Matches(text, "/Subtype\s*/Image").Count)
     End Sub
 
 End Class
