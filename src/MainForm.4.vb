@@ -605,6 +605,29 @@ Partial Public Class MainForm
         End If
     End Sub
 
+    Private Sub btnOpenFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenFolder.Click
+        If Not (m_CurrentProject Is Nothing) AndAlso (Directory.Exists(txtOutputFolder.Text) = True) Then
+            System.Diagnostics.Process.Start(txtOutputFolder.Text)
+        End If
+    End Sub
+
+    Private Sub btnManagePhotos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnManagePhotos.Click
+        Dim importForm As New ImportForm(Me)
+        importForm.ShowDialog(Me)
+    End Sub
+
+    Private Sub HelpButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, Button3.Click, Button4.Click, Button5.Click, Button7.Click, Button8.Click, userguideMenuItem.Click
+        System.Diagnostics.Process.Start("https://youtu.be/4_ct75Fi2zk")
+    End Sub
+
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        System.Diagnostics.Process.Start("https://youtu.be/97-AF5okStw")
+    End Sub
+
+    Private Sub registertoolstripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles registertoolstripMenuItem.Click
+        CheckLicense.LicenseCheck()
+    End Sub
+
     Private Sub aboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles aboutToolStripMenuItem.Click
         Dim aboutForm As New PicPalAboutBox
         aboutForm.ShowDialog()

@@ -90,21 +90,36 @@ Friend NotInheritable Class Ui
     End Function
 
     ''' <summary>
+    ''' Runs action on this thread's message loop once condition holds.
+    ''' </summary>
+    Public Shared Sub WaitThen(condition As Func(Of Boolean), action As Action)
+        Dim poll As New Timer With {.Interval = 50}
+        AddHandler poll.Tick, Sub()
+                                  If condition() Then
+                                      poll.Dispose()
+                                      action()
+                                  End If
+                              End Sub
+        poll.Start()
+    End Sub
+
+    ''' <summary>
     ''' Waits for the window's work to end, shown by its Cancel button turning into Close, then clicks it.
     ''' </summary>
     Public Shared Function CloseWhenDone() As Action(Of Form)
         Return Sub(f)
                    Dim button As Button = f.Controls.Find("btnCancel", True)(0)
-                   Dim poll As New Timer With {.Interval = 50}
-                   AddHandler poll.Tick, Sub()
-                                             If button.Text = "Close" Then
-                                                 poll.Dispose()
-                                                 button.PerformClick()
-                                             End If
-                                         End Sub
-                   poll.Start()
+                   WaitThen(Function() button.Text = "Close", AddressOf button.PerformClick)
                End Sub
     End Function
+
+    ''' <summary>
+    ''' Raises the Click of a button or menu item as a user's click does, whether or not its tab or menu
+    ''' is open.
+    ''' </summary>
+    Public Shared Sub Click(target As Object)
+        target.GetType().GetMethod("OnClick", Hidden, Nothing, {GetType(EventArgs)}, Nothing).Invoke(target, {EventArgs.Empty})
+    End Sub
 
     Public Shared ReadOnly Cancel As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Cancel
 

@@ -1,0 +1,110 @@
+Imports PICPAL
+
+Public Class OtherTests
+
+    ''' <summary>
+    ''' Opens Separate Photos by Date/Time from the main form, picks the camera and destination
+    ''' folders, and starts once the scan has counted the photos. Returns what the scan showed.
+    ''' </summary>
+    Private Function Separate(form As MainForm, camera As String, destination As String, move As Boolean) As String
+        Dim scanned As String = Nothing
+        Ui.Answer(Sub(f)
+                      Dim import As ImportForm = f
+                      import.btnImportFolder.PerformClick()
+                      import.btnBrowse.PerformClick()
+                      import.rdMove.Checked = move
+                      import.numMinutes.Value = 60
+                      Ui.WaitThen(Function() import.btnScan.Enabled,
+                                  Sub()
+                                      scanned = import.lblScan.Text
+                                      import.btnScan.PerformClick()
+                                      Ui.CloseWhenDone()(import)
+                                  End Sub)
+                  End Sub, Ui.Pick(camera), Ui.Pick(destination))
+        form.btnManagePhotos.PerformClick()
+        Return scanned
+    End Function
+
+    <Fact>
+    Public Sub SeparatePhotosGroupsTwoBurstsIntoDatedFolders()
+        Dim root As String = App.NewRoot()
+        Dim camera As String = Path.Combine(root, "Camera")
+        Dim taken As Date() = {#5/1/2026 10:00:00 AM#, #5/1/2026 10:40:00 AM#, #5/1/2026 1:00:00 PM#}
+        For i As Integer = 0 To 2
+            File.SetLastWriteTime(Photos.Make(camera, "c" & i & ".jpg", 64, 48), taken(i))
+        Next
+        Dim form As MainForm = App.Open(root)
+
+        Dim copied As String = Path.Combine(root, "Copied")
+        Assert.Equal("Scan complete - 3 images found.", Separate(form, camera, copied, False))
+        Dim dated As String = Directory.GetDirectories(copied).Single()
+        Assert.Matches("^\d{4}-\d\d-\d\d-\d\d-\d\d-\d\d$", Path.GetFileName(dated))
+        Assert.Equal({"c0.jpg", "c1.jpg"}, Directory.GetFiles(Path.Combine(dated, "1")).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
+        Assert.Equal({"c2.jpg"}, Directory.GetFiles(Path.Combine(dated, "2")).Select(AddressOf Path.GetFileName))
+        Assert.Equal(3, Directory.GetFiles(camera).Length)
+
+        Dim moved As String = Path.Combine(root, "Moved")
+        Separate(form, camera, moved, True)
+        Assert.Empty(Directory.GetFiles(camera))
+        Assert.Equal(3, Directory.GetFiles(moved, "*.jpg", SearchOption.AllDirectories).Length)
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub SeparatePhotosStartWithoutADestinationAsksForIt()
+        Dim root As String = App.NewRoot()
+        Dim camera As String = Path.GetDirectoryName(Photos.Make(Path.Combine(root, "Camera"), "c.jpg", 64, 48))
+        Dim form As MainForm = App.Open(root)
+        Ui.Answer(Sub(f)
+                      Dim import As ImportForm = f
+                      import.btnImportFolder.PerformClick()
+                      Ui.WaitThen(Function() import.btnScan.Enabled,
+                                  Sub()
+                                      import.btnScan.PerformClick()
+                                      import.Button2.PerformClick()
+                                  End Sub)
+                  End Sub, Ui.Pick(camera))
+        form.btnManagePhotos.PerformClick()
+
+        Assert.Equal({"Please select Target folder."}, Ui.Messages)
+        Assert.Equal({"c.jpg"}, Directory.GetFiles(camera).Select(AddressOf Path.GetFileName))
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub HelpButtonsOpenTheirVideos()
+        Dim log As String = Launcher.Watch("https://youtu.be/4_ct75Fi2zk", "https://youtu.be/97-AF5okStw")
+        Dim form As MainForm = App.Open(App.NewRoot())
+        For Each help As Object In {form.Button1, form.Button3, form.Button4, form.Button5, form.Button7, form.Button8, App.MenuItem(form, "userguideMenuItem"), form.Button6}
+            Ui.Click(help)
+        Next
+
+        Dim opened As String() = Launcher.Opened(log, 8)
+        Assert.Equal(7, opened.Count(Function(t) t = "https://youtu.be/4_ct75Fi2zk"))
+        Assert.Equal(1, opened.Count(Function(t) t = "https://youtu.be/97-AF5okStw"))
+        App.Close(form)
+    End Sub
+
+    ''' <summary>
+    ''' The output folder is given relative to the working folder, so that the program Mono looks for
+    ''' on PATH carries its name.
+    ''' </summary>
+    <Fact>
+    Public Sub OpenFolderButtonOpensTheOutputFolder()
+        Dim root As String = App.NewRoot()
+        Dim log As String = Launcher.Watch("PhotosOut")
+        Directory.CreateDirectory(Path.Combine(root, "PhotosOut"))
+        Dim form As MainForm = App.Open(root, newProject:="Folders")
+        Dim current As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = root
+        Try
+            form.txtOutputFolder.Text = "PhotosOut"
+            form.btnOpenFolder.PerformClick()
+            Assert.Equal({"PhotosOut"}, Launcher.Opened(log, 1))
+        Finally
+            Environment.CurrentDirectory = current
+        End Try
+        App.Close(form)
+    End Sub
+
+End Class
