@@ -190,6 +190,20 @@ DragDropEffects.Move)
         End If
     End Sub
 
+    ''' <summary>
+    ''' Records the row under the pointer and a box of the system's drag size around it; CellMouseMove
+    ''' starts dragging that row once the pointer leaves the box.
+    ''' </summary>
+    Private Sub dgImages_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgImages.MouseDown
+        rowIndexFromMouseDown = dgImages.HitTest(e.X, e.Y).RowIndex
+        If rowIndexFromMouseDown >= 0 Then
+            Dim dragSize As Size = SystemInformation.DragSize
+            dragBoxFromMouseDown = New Rectangle(New Point(e.X - (dragSize.Width \ 2), e.Y - (dragSize.Height \ 2)), dragSize)
+        Else
+            dragBoxFromMouseDown = Rectangle.Empty
+        End If
+    End Sub
+
     Private Sub dgImages_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgImages.DragOver
 
         ' Every drag over the grid is accepted as a move, because rows are only reordered within
@@ -394,7 +408,7 @@ DragDropEffects.Move)
                 Dim pNode As TreeNode = SelNode.Parent
                 pNode.Nodes.Remove(SelNode)
             Else
-                TreeView_Notes.Nodes.Remove(SelNode)
+                SelNode.Remove()
             End If
         End If
     End Sub

@@ -199,9 +199,9 @@ Partial Public Class MainForm
 
             m_AppSettings.InitFromSettings(m_CurrentProject)
             AppProject.SaveToXML(m_CurrentProject.m_Project, m_CurrentProject.ProjectFilePath)
-            m_CurrentProject.m_HasChanges = False
 
             LoadCurrentinGUI()
+            m_CurrentProject.m_HasChanges = False
             EnableDisableProjectControls(True)
             EnableDisableProjectMenu(True)
             Dim link As New ProjectLink()
@@ -238,7 +238,7 @@ Partial Public Class MainForm
     Private Sub OpenProject(ByVal sProjectPath As String)
         If Not (m_CurrentProject Is Nothing) Then
             ' Opening the project that is already open does nothing. The comparison ignores case.
-            If (m_CurrentProject.m_Project.ProjectFileName.ToUpperInvariant() = sProjectPath.ToUpperInvariant()) Then
+            If (m_CurrentProject.ProjectFilePath.ToUpperInvariant() = sProjectPath.ToUpperInvariant()) Then
                 Return
             ElseIf (CloseProject(True) = False) Then
                 Return

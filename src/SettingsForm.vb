@@ -219,7 +219,7 @@ Public Class SettingsForm
         System.Diagnostics.Process.Start("https://youtu.be/4_ct75Fi2zk")
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click, Button6.Click
         System.Diagnostics.Process.Start("https://youtu.be/4_ct75Fi2zk")
     End Sub
 

@@ -64,8 +64,18 @@ Friend Module App
         Assert.Empty(Ui.Errors)
     End Sub
 
+    ''' <summary>
+    ''' A new project of that name holding the given photos, made through New Project and Import Photo(s).
+    ''' </summary>
+    Public Function OpenWithPhotos(root As String, ParamArray names As String()) As MainForm
+        Dim form As MainForm = Open(root, newProject:="Photos")
+        Ui.Answer(Ui.Pick(names.Select(Function(n) Photos.Make(Path.Combine(root, "Camera"), n, 320, 240)).ToArray()))
+        form.btnAddFiles.PerformClick()
+        Return form
+    End Function
+
     Public Function MenuItem(form As MainForm, name As String) As ToolStripMenuItem
         Return form.Controls.OfType(Of MenuStrip)().First().Items.OfType(Of ToolStripMenuItem) _
-            .SelectMany(Function(top) top.DropDownItems.OfType(Of ToolStripMenuItem)).First(Function(i) i.Name = name)
+            .SelectMany(Function(top) top.DropDownItems.OfType(Of ToolStripMenuItem).Concat({top})).First(Function(i) i.Name = name)
     End Function
 End Module

@@ -114,11 +114,17 @@ Friend NotInheritable Class Ui
     End Function
 
     ''' <summary>
-    ''' Raises the Click of a button or menu item as a user's click does, whether or not its tab or menu
-    ''' is open.
+    ''' Raises the Click of a button or menu item, whether or not its tab or menu is open.
     ''' </summary>
     Public Shared Sub Click(target As Object)
-        target.GetType().GetMethod("OnClick", Hidden, Nothing, {GetType(EventArgs)}, Nothing).Invoke(target, {EventArgs.Empty})
+        Raise(target, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Raises an event of a control through its On method, as the control does on user input.
+    ''' </summary>
+    Public Shared Sub Raise(target As Object, method As String, args As EventArgs)
+        target.GetType().GetMethod(method, Hidden, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
     End Sub
 
     Public Shared ReadOnly Cancel As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Cancel
