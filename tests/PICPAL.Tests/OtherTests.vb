@@ -72,16 +72,41 @@ Public Class OtherTests
     End Sub
 
     <Fact>
-    Public Sub HelpButtonsOpenTheirVideos()
-        Dim log As String = Launcher.Watch("https://youtu.be/4_ct75Fi2zk", "https://youtu.be/97-AF5okStw")
+    Public Sub HelpButtonsOpenTheirVideosAndTheBannerTheDonation()
+        Dim donate As String = "https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=donate%40sample-vendor%2eexample&lc=US&item_name=Jane%20Sample&currency_code=USD&bn=PP-DonationsBF%3abtn_donateCC_LG%2egif%3aNonHosted"
+        Dim log As String = Launcher.Watch("https://youtu.be/4_ct75Fi2zk", "https://youtu.be/97-AF5okStw", donate)
         Dim form As MainForm = App.Open(App.NewRoot())
         For Each help As Object In {form.Button1, form.Button3, form.Button4, form.Button5, form.Button7, form.Button8, App.MenuItem(form, "userguideMenuItem"), form.Button6}
             Ui.Click(help)
         Next
+        Ui.Raise(form.PictureBox1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
 
-        Dim opened As String() = Launcher.Opened(log, 8)
+        Dim opened As String() = Launcher.Opened(log, 9)
         Assert.Equal(7, opened.Count(Function(t) t = "https://youtu.be/4_ct75Fi2zk"))
         Assert.Equal(1, opened.Count(Function(t) t = "https://youtu.be/97-AF5okStw"))
+        Assert.Equal(1, opened.Count(Function(t) t = donate))
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheProgramsNameVersionAndCompany()
+        Dim form As MainForm = App.Open(App.NewRoot())
+        Dim shown As String() = Nothing
+        Ui.Answer(Sub(f)
+                      Dim about As PicPalAboutBox = f
+                      shown = {about.Text, about.LabelProductName.Text, about.LabelVersion.Text, about.LabelCompanyName.Text}
+                      about.OKButton.PerformClick()
+                  End Sub)
+        Ui.Click(App.MenuItem(form, "aboutToolStripMenuItem"))
+        Assert.Equal({"About PicPal", "PicPal", "Version 1.0.0.0", "PicPal"}, shown)
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub RegisterNowRunsTheLicenceCheck()
+        Dim form As MainForm = App.Open(App.NewRoot())
+        Ui.Click(App.MenuItem(form, "registertoolstripMenuItem"))
+        Assert.Equal({"PicPal could not verify its licence: the licence service is not available."}, Ui.Messages)
         App.Close(form)
     End Sub
 

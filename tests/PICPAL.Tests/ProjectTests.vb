@@ -95,4 +95,20 @@ Public Class ProjectTests
         App.Close(form)
     End Sub
 
+    <Fact>
+    Public Sub TheRecentSubmenuListsTheSixLatestAndOpensTheChosenOne()
+        Dim form As MainForm = App.Open(App.NewRoot(), newProject:="P1")
+        For i As Integer = 2 To 7
+            Ui.Answer(App.NameProject("P" & i))
+            form.newToolStripButton.PerformClick()
+        Next
+        Dim recent As ToolStripItemCollection = App.MenuItem(form, "recentprojectsmenuitem").DropDownItems
+        Assert.Equal({"1 - P7", "2 - P6", "3 - P5", "4 - P4", "5 - P3", "6 - P2"}, recent.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+
+        Ui.Click(recent(2))
+        Assert.Equal("P5", form.lblProjectName.Text)
+        Assert.Equal("1 - P5", App.MenuItem(form, "recentprojectsmenuitem").DropDownItems(0).Text)
+        App.Close(form)
+    End Sub
+
 End Class

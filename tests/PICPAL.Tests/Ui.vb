@@ -108,7 +108,7 @@ Friend NotInheritable Class Ui
     ''' </summary>
     Public Shared Function CloseWhenDone() As Action(Of Form)
         Return Sub(f)
-                   Dim button As Button = f.Controls.Find("btnCancel", True)(0)
+                   Dim button As Button = Find(Of Button)(f, "btnCancel")
                    WaitThen(Function() button.Text = "Close", AddressOf button.PerformClick)
                End Sub
     End Function
@@ -116,6 +116,10 @@ Friend NotInheritable Class Ui
     ''' <summary>
     ''' Raises the Click of a button or menu item, whether or not its tab or menu is open.
     ''' </summary>
+    Public Shared Function Find(Of T As Control)(f As Form, name As String) As T
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
     Public Shared Sub Click(target As Object)
         Raise(target, "OnClick", EventArgs.Empty)
     End Sub
