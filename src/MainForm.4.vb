@@ -231,6 +231,7 @@ Partial Public Class MainForm
         Else
             closemenuitem.Enabled = enable
             savemenuitem.Enabled = enable
+            openfoldermenuitem.Enabled = enable
             closeToolStripButton.Enabled = enable
             saveToolStripButton.Enabled = enable
         End If

@@ -22,12 +22,27 @@ Public Class ConvertTests
         App.Close(form)
     End Sub
 
+    <Fact>
+    Public Sub ImportFolderAddsItsPictures()
+        Dim root As String = App.NewRoot()
+        Dim camera As String = Path.Combine(root, "Camera")
+        Photos.Make(camera, "b.jpg", 64, 48)
+        Photos.Make(camera, "a.jpg", 64, 48)
+        File.WriteAllText(Path.Combine(camera, "notes.txt"), "not a picture")
+        Dim form As MainForm = App.Open(root, newProject:="Folder")
+        Ui.Answer(Ui.Pick(camera))
+        form.btnAddFolder.PerformClick()
+
+        Assert.Equal({"a.jpg", "b.jpg"}, form.m_CurrentProject.m_Project.FileEntry.Select(Function(f) f.FileName))
+        Assert.Equal(2, Project.LoadFromFile(Path.Combine(root, "Projects", "Folder", "Folder.cpr")).FileEntry.Count)
+        App.Close(form)
+    End Sub
+
     ''' <summary>
     ''' Imports five 1600 x 1200 photos with descriptions into a new project for John Smith of 12 Oak St,
     ''' lets setUp choose the options and converts them. Returns the target folder.
     ''' </summary>
-    Private Function Convert(setUp As Action(Of MainForm), Optional company As CompanyInfo = Nothing) As String
-        Dim root As String = App.NewRoot()
+    Private Function Convert(root As String, setUp As Action(Of MainForm), Optional company As CompanyInfo = Nothing) As String
         Dim form As MainForm = App.Open(root, Sub(s) If company IsNot Nothing Then s.Companies.Add(company), "Convert")
         Ui.Answer(Ui.Pick(Enumerable.Range(1, 5).Select(Function(i) Photos.Make(Path.Combine(root, "Camera"), "p" & i & ".jpg")).ToArray()))
         form.btnAddFiles.PerformClick()
@@ -41,12 +56,12 @@ Public Class ConvertTests
         Ui.Answer(Ui.CloseWhenDone())
         form.btnConvert.PerformClick()
         App.Close(form)
-        Return Path.Combine(root, "Output", "Smith, John - 12 Oak St")
+        Return Directory.GetDirectories(Path.Combine(root, "Output")).Max()
     End Function
 
     <Fact>
     Public Sub ConvertResizesAndRenamesWithTheSize()
-        Dim target As String = Convert(Sub(form)
+        Dim target As String = Convert(App.NewRoot(), Sub(form)
                                            form.chkSize1.Checked = True
                                            form.chkRename.Checked = True
                                            form.txtReName.Text = "Claim"
@@ -61,11 +76,17 @@ Public Class ConvertTests
         Assert.Equal({"Processed"}, Directory.GetFileSystemEntries(target).Select(AddressOf Path.GetFileName))
     End Sub
 
+    ''' <summary>
+    ''' The client's folder is taken already, so the output goes to the next free name.
+    ''' </summary>
     <Fact>
-    Public Sub ConvertZipsTheProcessedPhotos()
-        Dim target As String = Convert(Sub(form) form.chkCreateZip.Checked = True)
+    Public Sub ConvertZipsTheProcessedPhotosInAFreeFolder()
+        Dim root As String = App.NewRoot()
+        Directory.CreateDirectory(Path.Combine(root, "Output", "Smith, John - 12 Oak St"))
+        Dim target As String = Convert(root, Sub(form) form.chkCreateZip.Checked = True)
 
-        Using zip As New ZipFile(Path.Combine(target, "Smith, John - 12 Oak St.zip"))
+        Assert.Equal("Smith, John - 12 Oak St(1)", Path.GetFileName(target))
+        Using zip As New ZipFile(Path.Combine(target, "Smith, John - 12 Oak St(1).zip"))
             Assert.Equal({"p1.JPG", "p2.JPG", "p3.JPG", "p4.JPG", "p5.JPG"}, zip.Cast(Of ZipEntry).Select(Function(e) e.Name).OrderBy(Function(n) n))
         End Using
     End Sub
@@ -75,7 +96,7 @@ Public Class ConvertTests
         Dim root As String = App.NewRoot()
         Dim logo As String = Photos.Make(root, "logo.jpg", 200, 100)
         Dim company As New CompanyInfo With {.ShortCode = "ACME", .CompanyName = "Acme Adjusters", .Information = "1 Main St", .ImageName = logo}
-        Dim target As String = Convert(Sub(form)
+        Dim target As String = Convert(root, Sub(form)
                                            form.chkPDF.Checked = True
                                            form.cmbNumPics.SelectedIndex = 3
                                            form.cmbCompanyList.SelectedIndex = 1

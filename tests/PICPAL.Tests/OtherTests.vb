@@ -111,25 +111,26 @@ Public Class OtherTests
     End Sub
 
     ''' <summary>
-    ''' The output folder is given relative to the working folder, so that the program Mono looks for
-    ''' on PATH carries its name.
+    ''' The projects are kept in the working folder and the output folder is given relative to it, so
+    ''' that the programs Mono looks for on PATH carry their names.
     ''' </summary>
     <Fact>
-    Public Sub OpenFolderButtonOpensTheOutputFolder()
+    Public Sub OpenFolderOpensTheProjectAndTheOutputFolder()
         Dim root As String = App.NewRoot()
-        Dim log As String = Launcher.Watch("PhotosOut")
+        Dim log As String = Launcher.Watch("Folders", "PhotosOut")
         Directory.CreateDirectory(Path.Combine(root, "PhotosOut"))
-        Dim form As MainForm = App.Open(root, newProject:="Folders")
         Dim current As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = root
         Try
+            Dim form As MainForm = App.Open(root, Sub(s) s.DefaultFolder = "", "Folders")
+            Ui.Click(App.MenuItem(form, "openfoldermenuitem"))
             form.txtOutputFolder.Text = "PhotosOut"
             form.btnOpenFolder.PerformClick()
-            Assert.Equal({"PhotosOut"}, Launcher.Opened(log, 1))
+            Assert.Equal({"Folders", "PhotosOut"}, Launcher.Opened(log, 2))
+            App.Close(form)
         Finally
             Environment.CurrentDirectory = current
         End Try
-        App.Close(form)
     End Sub
 
 End Class

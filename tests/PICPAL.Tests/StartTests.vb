@@ -21,4 +21,13 @@ Public Class StartTests
         App.Close(form)
     End Sub
 
+    <Fact>
+    Public Sub TheStartShowsTheMainFormOnlyBehindTheLicenceCheck()
+        Ui.Start()
+        Dim open As Integer = Application.OpenForms.Count
+        AppMgr.Main()
+        Assert.Equal({"PicPal could not verify its licence: the licence service is not available."}, Ui.Messages)
+        Assert.Equal(open, Application.OpenForms.Count)
+    End Sub
+
 End Class

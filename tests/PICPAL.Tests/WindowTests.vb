@@ -3,7 +3,7 @@ Imports PICPAL
 Public Class WindowTests
 
     <Fact>
-    Public Sub CloseProjectAsksToSaveOnlyWhenSomethingChanged()
+    Public Sub ClosingAProjectOrTheWindowAsksToSaveOnlyWhenSomethingChanged()
         Dim root As String = App.NewRoot()
         Dim file As String = Path.Combine(root, "Projects", "Claim", "Claim.cpr")
         Dim form As MainForm = App.Open(root, newProject:="Claim")
@@ -27,6 +27,14 @@ Public Class WindowTests
         Assert.Equal("C-2", Project.LoadFromFile(file).ClaimNumber)
         Assert.Null(form.m_CurrentProject)
         Assert.False(form.btnConvert.Enabled)
+
+        Ui.Answer(Sub(f) CType(f, RecentProjectsForm).btnOK.PerformClick())
+        form.openToolStripButton.PerformClick()
+        form.txtClaimNumber.Text = "C-3"
+        Ui.Reply(DialogResult.Yes)
+        form.Close()
+        Assert.Equal(3, Ui.Messages.Count)
+        Assert.Equal("C-3", Project.LoadFromFile(file).ClaimNumber)
         App.Close(form)
     End Sub
 
