@@ -105,8 +105,8 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Files are listed grouped by pattern, all .jpg first and then .jpeg, .gif and .png, not
-    ''' sorted by name. An empty directory gives a zero-length array.
+    ''' Files are listed grouped by extension in either case, all .jpg first and then .jpeg, .gif and
+    ''' .png, not sorted by name. An empty directory gives a zero-length array.
     ''' </summary>
     Public Shared Function MultipleFileFilter(ByVal dir As String) As String()
 
@@ -127,7 +127,7 @@ Partial Public Class MainForm
         'enumerate through each entry in string array & store
         'the related files in ArrayList object
         For Each sFilter As String In strFilter
-            aryFi.AddRange(di.GetFiles(sFilter))
+            aryFi.AddRange(Array.FindAll(di.GetFiles(), Function(fi) "*" & fi.Extension.ToLowerInvariant() = sFilter))
         Next
 
         'create a string array to retun the value
@@ -449,6 +449,7 @@ DragDropEffects.Move)
                             ' saved at 500 characters or fewer.
                             c.Value = sCellNote
                             m_CurrentProject.m_Project.FileEntry(c.RowIndex).Description = sCellNote
+                            MarkChanged()
                         End If
                     Next
 
@@ -460,6 +461,14 @@ DragDropEffects.Move)
                 End If
             End If
         End If
+    End Sub
+
+    Private Sub LinkLabel_Expand_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel_Expand.LinkClicked
+        TreeView_Notes.ExpandAll()
+    End Sub
+
+    Private Sub LinkLabel_Collapse_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel_Collapse.LinkClicked
+        TreeView_Notes.CollapseAll()
     End Sub
 #End Region
 
@@ -763,8 +772,8 @@ DragDropEffects.Move)
         btnRename.Enabled = Not (chkRename.Checked) And (txtReName.Text.Length > 0)
         txtReName.Enabled = chkRename.Checked
         chkAddImageSize.Enabled = chkRename.Checked
-        ' While renaming is on, column 1 is set read-only.
-        dgImages.Columns(1).ReadOnly = chkRename.Checked
+        ' While renaming is on, the file name column is set read-only.
+        dgImages.Columns(2).ReadOnly = chkRename.Checked
         MarkChanged()
     End Sub
 
@@ -787,6 +796,7 @@ DragDropEffects.Move)
             If m_CurrentProject.m_Project.FileEntry.Count > nCnt Then
                 If (e.ColumnIndex = 3) Then
                     m_CurrentProject.m_Project.FileEntry(nCnt).Description = dgImages.Rows(nCnt).Cells(e.ColumnIndex).Value
+                    MarkChanged()
                 ElseIf e.ColumnIndex = 0 And Not m_CurrentProject Is Nothing Then
                     ' The project is marked changed only when the checked state really differs.
                     If m_CurrentProject.m_Project.FileEntry(nCnt).IsChecked <> dgImages.Rows(nCnt).Cells(e.ColumnIndex).Value Then

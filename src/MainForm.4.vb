@@ -166,7 +166,7 @@ Partial Public Class MainForm
         txtReName.Enabled = chkRename.Checked
         chkAddImageSize.Enabled = chkRename.Checked
         ' The file name column cannot be edited while auto-rename is on.
-        dgImages.Columns(1).ReadOnly = chkRename.Checked
+        dgImages.Columns(2).ReadOnly = chkRename.Checked
 
         chkPDF.Enabled = enabled
         cmbNumPics.Enabled = enabled
@@ -291,6 +291,7 @@ Partial Public Class MainForm
             MessageBox.Show("Failed to open project, the project may have been removed from the Projects folder.", "PicPal")
             ' A project that fails to load is dropped from the recent list.
             m_AppSettings.RemoveProject(sProjectPath)
+            m_CurrentProject = Nothing
             EnableDisableProjectMenu(False)
         End If
     End Sub
@@ -331,6 +332,7 @@ Partial Public Class MainForm
                 For i = 1 To m_CurrentProject.m_Project.FileEntry.Count
                     AddItem(m_CurrentProject.FileFullPath(i - 1), m_CurrentProject.m_Project.FileEntry(i - 1).Description, CStr(IIf(Not String.IsNullOrEmpty(sGroup), sGroup & " (" & i.ToString() & ")", "")), m_CurrentProject.m_Project.FileEntry(i - 1).IsChecked)
                 Next
+                dgImages.CancelEdit()
                 RefreshThumbnails()
             End If
         Else
@@ -485,6 +487,7 @@ Partial Public Class MainForm
     Private Function SaveProject() As Boolean
         Dim bRes As Boolean
 
+        dgImages.EndEdit()
         UpdateCurrentFromGUI()
         AppProject.SaveToXML(m_CurrentProject.m_Project, m_CurrentProject.ProjectFilePath)
         m_CurrentProject.m_HasChanges = False
@@ -523,7 +526,7 @@ Partial Public Class MainForm
 
     Private Sub btnAddFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddFiles.Click
         Dim dialog As New OpenFileDialog()
-        dialog.Filter = "Image Files (*.jpg;*.jpeg;*.gif;*.png)|*.jpg;*.jpeg;*.gif;*.png"
+        dialog.Filter = "Image Files (*.jpg;*.jpeg;*.gif;*.png)|*.jpg;*.jpeg;*.gif;*.png;*.JPG;*.JPEG;*.GIF;*.PNG"
         dialog.Title = "Select Image Files"
         dialog.Multiselect = True
         If (dialog.ShowDialog = Windows.Forms.DialogResult.OK) Then

@@ -9,14 +9,20 @@ Public Class ConvertTests
         Dim root As String = App.NewRoot()
         Dim camera As String = Path.Combine(root, "Camera")
         Dim form As MainForm = App.Open(root, newProject:="Import")
-        Ui.Answer(Ui.Pick(Photos.Make(camera, "img10.jpg"), Photos.Make(camera, "img2.jpg"), Photos.Make(camera, "img1.jpg")))
+        Dim picked As String() = {Photos.Make(camera, "img10.jpg", 64, 48), Photos.Make(camera, "IMG2.JPG", 64, 48), Photos.Make(camera, "img1.jpg", 64, 48)}
+        File.WriteAllText(Path.Combine(camera, "notes.txt"), "not a picture")
+        Dim listed As New List(Of String)
+        Ui.Answer(Ui.List(camera, listed), Ui.Pick(picked))
+        form.btnAddFiles.PerformClick()
         form.btnAddFiles.PerformClick()
         Ui.Answer(Ui.Pick(Path.Combine(camera, "img1.jpg")))
         form.btnAddFiles.PerformClick()
 
+        Assert.Equal({"img1.jpg", "img10.jpg", "IMG2.JPG"}, listed.OrderBy(Function(n) n))
         Dim names = form.dgImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(2).Value)
-        Assert.Equal({"img1", "img2", "img10", "img1_1"}, names)
-        Assert.Equal({"img1.jpg", "img2.jpg", "img10.jpg", "img1_1.jpg"}, form.m_CurrentProject.m_Project.FileEntry.Select(Function(f) f.FileName))
+        Assert.Equal({"img1", "IMG2", "img10", "img1_1"}, names)
+        Assert.Equal({"img1.jpg", "IMG2.JPG", "img10.jpg", "img1_1.jpg"}, form.m_CurrentProject.m_Project.FileEntry.Select(Function(f) f.FileName))
+        Assert.All(form.m_CurrentProject.m_Project.FileEntry, Sub(f) Assert.True(f.IsChecked))
         Assert.True(File.Exists(Path.Combine(root, "Projects", "Import", "Files", "img1_1.jpg")))
         Assert.Equal(4, form.numTotalFiles.Value)
         App.Close(form)
@@ -26,14 +32,14 @@ Public Class ConvertTests
     Public Sub ImportFolderAddsItsPictures()
         Dim root As String = App.NewRoot()
         Dim camera As String = Path.Combine(root, "Camera")
-        Photos.Make(camera, "b.jpg", 64, 48)
+        Photos.Make(camera, "B.JPG", 64, 48)
         Photos.Make(camera, "a.jpg", 64, 48)
         File.WriteAllText(Path.Combine(camera, "notes.txt"), "not a picture")
         Dim form As MainForm = App.Open(root, newProject:="Folder")
         Ui.Answer(Ui.Pick(camera))
         form.btnAddFolder.PerformClick()
 
-        Assert.Equal({"a.jpg", "b.jpg"}, form.m_CurrentProject.m_Project.FileEntry.Select(Function(f) f.FileName))
+        Assert.Equal({"a.jpg", "B.JPG"}, form.m_CurrentProject.m_Project.FileEntry.Select(Function(f) f.FileName))
         Assert.Equal(2, Project.LoadFromFile(Path.Combine(root, "Projects", "Folder", "Folder.cpr")).FileEntry.Count)
         App.Close(form)
     End Sub
@@ -64,6 +70,7 @@ Public Class ConvertTests
         Dim target As String = Convert(App.NewRoot(), Sub(form)
                                            form.chkSize1.Checked = True
                                            form.chkRename.Checked = True
+                                           Assert.True(form.dgImages.Rows(0).Cells(2).ReadOnly)
                                            form.txtReName.Text = "Claim"
                                            form.chkAddImageSize.Checked = True
                                        End Sub)

@@ -18,30 +18,44 @@ Public Class GridTests
         Assert.All(form.dgImages.Rows.Cast(Of DataGridViewRow), Sub(r) Assert.True(r.Cells(0).Value))
 
         form.ToolStripButton2.PerformClick()
-        form.dgImages.Rows(1).Cells(0).Value = True
+        For Each row As Integer In {0, 2}
+            Dim box As Rectangle = form.dgImages.GetCellDisplayRectangle(0, row, False)
+            Dim tick As New MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width \ 2, box.Y + box.Height \ 2, 0)
+            Ui.Raise(form.dgImages, "OnMouseDown", tick)
+            Ui.Raise(form.dgImages, "OnMouseUp", tick)
+            Ui.Raise(form.dgImages, "OnMouseClick", tick)
+        Next
         form.ToolStripButton3.PerformClick()
 
-        Assert.Equal({"a", "c"}, Names(form))
-        Assert.Equal({"a.jpg", "c.jpg"}, entries.Select(Function(f) f.FileName))
+        Assert.Equal({"b"}, Names(form))
+        Assert.Equal({"b.jpg"}, entries.Select(Function(f) f.FileName))
         Dim files As String = Path.Combine(root, "Projects", "Photos", "Files")
-        Assert.Equal({"a.jpg", "c.jpg"}, Directory.GetFiles(files).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
-        Assert.Equal(2, Project.LoadFromFile(Path.Combine(root, "Projects", "Photos", "Photos.cpr")).FileEntry.Count)
-        Assert.Equal(2, form.numTotalFiles.Value)
+        Assert.Equal({"b.jpg"}, Directory.GetFiles(files).Select(AddressOf Path.GetFileName))
+        Assert.Equal(1, Project.LoadFromFile(Path.Combine(root, "Projects", "Photos", "Photos.cpr")).FileEntry.Count)
+        Assert.Equal(1, form.numTotalFiles.Value)
         App.Close(form)
     End Sub
 
     <Fact>
-    Public Sub AnEditedDescriptionIsKeptInTheProject()
+    Public Sub AnEditedDescriptionIsSavedFromTheToolStripAndOnClose()
         Dim root As String = App.NewRoot()
         Dim form As MainForm = App.OpenWithPhotos(root, "a.jpg", "b.jpg")
+        Dim cpr As String = Path.Combine(root, "Projects", "Photos", "Photos.cpr")
         form.dgImages.CurrentCell = form.dgImages.Rows(1).Cells(3)
         form.dgImages.BeginEdit(True)
         form.dgImages.EditingControl.Text = "Cracked tile"
-        form.dgImages.EndEdit()
-
-        Assert.Equal("Cracked tile", form.m_CurrentProject.m_Project.FileEntry(1).Description)
         form.saveToolStripButton.PerformClick()
-        Assert.Equal("Cracked tile", Project.LoadFromFile(Path.Combine(root, "Projects", "Photos", "Photos.cpr")).FileEntry(1).Description)
+        Assert.Equal("Cracked tile", Project.LoadFromFile(cpr).FileEntry(1).Description)
+
+        form.dgImages.CurrentCell = form.dgImages.Rows(0).Cells(3)
+        form.dgImages.BeginEdit(True)
+        form.dgImages.EditingControl.Text = "Loose ridge"
+        form.dgImages.EndEdit()
+        Assert.Equal("Loose ridge", form.m_CurrentProject.m_Project.FileEntry(0).Description)
+        Ui.Reply(DialogResult.Yes)
+        form.closeToolStripButton.PerformClick()
+        Assert.Equal({"Do you want to save the changes made to current project?"}, Ui.Messages)
+        Assert.Equal("Loose ridge", Project.LoadFromFile(cpr).FileEntry(0).Description)
         App.Close(form)
     End Sub
 

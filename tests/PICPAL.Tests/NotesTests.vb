@@ -142,7 +142,7 @@ Public Class NotesTests
     End Sub
 
     <Fact>
-    Public Sub AutoHideCollapsesTheNotesPanelOverThePhotosAndShowsItOverItsButton()
+    Public Sub NotesPanelAutoHidesOverThePhotosAndItsLinksExpandAndCollapseTheTree()
         Dim form As MainForm = App.Open(App.NewRoot())
         Ui.Raise(form.dgImages, "OnMouseEnter", EventArgs.Empty)
         Assert.False(form.SplitContainer4.Panel2Collapsed)
@@ -151,6 +151,27 @@ Public Class NotesTests
         Assert.True(form.SplitContainer4.Panel2Collapsed)
         Ui.Raise(form.Button2, "OnMouseEnter", EventArgs.Empty)
         Assert.False(form.SplitContainer4.Panel2Collapsed)
+
+        Ui.Raise(form.LinkLabel_Expand, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(form.LinkLabel_Expand.Links(0)))
+        Assert.True(Node(form, "Roof", "Asphalt", "Hail").IsExpanded)
+        Ui.Raise(form.LinkLabel_Collapse, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(form.LinkLabel_Collapse.Links(0)))
+        Assert.False(Node(form, "Roof").IsExpanded)
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub ACaptionGivenWithUseItIsSavedOnClose()
+        Dim root As String = App.NewRoot()
+        Dim form As MainForm = App.OpenWithPhotos(root, "a.jpg")
+        form.TreeView_Notes.SelectedNode = Node(form, "Roof", "Asphalt", "Hail", "Shingle")
+        form.dgImages.ClearSelection()
+        form.dgImages.Rows(0).Cells(3).Selected = True
+        form.btnUse.PerformClick()
+        Ui.Reply(DialogResult.Yes)
+        form.closeToolStripButton.PerformClick()
+
+        Assert.Equal({"Do you want to save the changes made to current project?"}, Ui.Messages)
+        Assert.Equal("This is a photo of hail damage to the roof shingles", Project.LoadFromFile(Path.Combine(root, "Projects", "Photos", "Photos.cpr")).FileEntry(0).Description)
         App.Close(form)
     End Sub
 

@@ -31,7 +31,7 @@ Public Class OtherTests
         Dim camera As String = Path.Combine(root, "Camera")
         Dim taken As Date() = {#5/1/2026 10:00:00 AM#, #5/1/2026 10:40:00 AM#, #5/1/2026 1:00:00 PM#}
         For i As Integer = 0 To 2
-            File.SetLastWriteTime(Photos.Make(camera, "c" & i & ".jpg", 64, 48), taken(i))
+            File.SetLastWriteTime(Photos.Make(camera, "c" & i & If(i = 2, ".JPG", ".jpg"), 64, 48), taken(i))
         Next
         Dim form As MainForm = App.Open(root)
 
@@ -39,14 +39,16 @@ Public Class OtherTests
         Assert.Equal("Scan complete - 3 images found.", Separate(form, camera, copied, False))
         Dim dated As String = Directory.GetDirectories(copied).Single()
         Assert.Matches("^\d{4}-\d\d-\d\d-\d\d-\d\d-\d\d$", Path.GetFileName(dated))
-        Assert.Equal({"c0.jpg", "c1.jpg"}, Directory.GetFiles(Path.Combine(dated, "1")).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
-        Assert.Equal({"c2.jpg"}, Directory.GetFiles(Path.Combine(dated, "2")).Select(AddressOf Path.GetFileName))
+        ' The folders are numbered in the order the folder lists its files, which the file system decides.
+        Dim groups = Directory.GetDirectories(dated).Select(Function(d) String.Join(" ", Directory.GetFiles(d).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n)))
+        Assert.Equal({"c0.jpg c1.jpg", "c2.JPG"}, groups.OrderBy(Function(g) g))
+        Assert.Equal({"1", "2"}, Directory.GetDirectories(dated).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
         Assert.Equal(3, Directory.GetFiles(camera).Length)
 
         Dim moved As String = Path.Combine(root, "Moved")
         Separate(form, camera, moved, True)
         Assert.Empty(Directory.GetFiles(camera))
-        Assert.Equal(3, Directory.GetFiles(moved, "*.jpg", SearchOption.AllDirectories).Length)
+        Assert.Equal(3, Directory.GetFiles(moved, "*", SearchOption.AllDirectories).Length)
         App.Close(form)
     End Sub
 

@@ -82,16 +82,37 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
-    Public Sub AProjectThatFailsToLoadLeavesTheRecentList()
-        Dim root As String = App.NewRoot()
-        Dim missing As String = Path.Combine(root, "Gone", "Gone.cpr")
-        Dim form As MainForm = App.Open(root, Sub(s) s.RecentProjects.Add(New ProjectLink With {.ProjectName = "Gone", .ProjectFilePath = missing}))
+    Public Sub OpeningTheOpenProjectKeepsItsUnsavedEdits()
+        Dim form As MainForm = App.Open(App.NewRoot(), newProject:="Open")
+        form.txtClaimNumber.Text = "C-17"
         Ui.Answer(Sub(f) CType(f, RecentProjectsForm).btnOK.PerformClick())
         form.openToolStripButton.PerformClick()
 
+        Assert.Empty(Ui.Messages)
+        Assert.Equal("C-17", form.txtClaimNumber.Text)
+        Assert.True(form.m_CurrentProject.m_HasChanges)
+        App.Close(form)
+    End Sub
+
+    <Fact>
+    Public Sub AProjectThatFailsToLoadLeavesTheRecentListAndAnotherOpensAfterIt()
+        Dim root As String = App.NewRoot()
+        Dim missing As String = Path.Combine(root, "Gone", "Gone.cpr")
+        Dim form As MainForm = App.Open(root, Sub(s) s.RecentProjects.Add(New ProjectLink With {.ProjectName = "Gone", .ProjectFilePath = missing}), "Kept")
+        Ui.Answer(Sub(f)
+                      Dim dialog As RecentProjectsForm = f
+                      dialog.lstProjects.Items(1).Selected = True
+                      dialog.btnOK.PerformClick()
+                  End Sub)
+        form.openToolStripButton.PerformClick()
+
         Assert.Equal("Failed to open project, the project may have been removed from the Projects folder.", Ui.Messages.Single())
-        Assert.Empty(form.m_AppSettings.m_Settings.RecentProjects)
-        Assert.Null(form.m_CurrentProject.m_Project)
+        Assert.Equal({"Kept"}, form.m_AppSettings.m_Settings.RecentProjects.Select(Function(l) l.ProjectName))
+        Assert.Null(form.m_CurrentProject)
+        Ui.Answer(Sub(f) CType(f, RecentProjectsForm).btnOK.PerformClick())
+        form.openToolStripButton.PerformClick()
+        Assert.Equal("Kept", form.lblProjectName.Text)
+        Assert.Empty(Ui.Errors)
         App.Close(form)
     End Sub
 

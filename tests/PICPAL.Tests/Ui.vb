@@ -82,10 +82,57 @@ Friend NotInheritable Class Ui
                        CType(GetType(FolderBrowserDialog).GetField("okButton", Hidden).GetValue(dialog), Button).PerformClick()
                        CType(dialog, FolderBrowserDialog).SelectedPath = paths(0)
                    Else
-                       Dim names As String = If(paths.Length = 1, paths(0), String.Join(" ", paths.Select(Function(p) """" & p & """")))
-                       CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = names
-                       CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                       OpenName(dialog, If(paths.Length = 1, paths(0), String.Join(" ", paths.Select(Function(p) """" & p & """"))))
                    End If
+               End Sub
+    End Function
+
+    ''' <summary>
+    ''' Types name into a file dialog and clicks its Open or Save button, which opens a folder or
+    ''' closes the dialog, then runs after.
+    ''' </summary>
+    Private Shared Sub OpenName(dialog As Object, name As String, Optional after As Action = Nothing)
+        WhenStill(dialog, Sub()
+                              CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = name
+                              CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                              after?.Invoke()
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's file dialog makes thumbnails of the pictures it lists on a thread that holds a lock
+    ''' while it waits for the window. Opening a folder or closing the dialog waits for the same lock,
+    ''' so action runs once that thread is told to stop and has let the lock go.
+    ''' </summary>
+    Private Shared Sub WhenStill(dialog As Object, action As Action)
+        Dim view As Object = GetType(FileDialog).GetField("mwfFileView", Hidden).GetValue(dialog)
+        Dim creator As Object = view.GetType().GetField("thumbCreator", Hidden).GetValue(view)
+        If creator Is Nothing Then
+            action()
+            Return
+        End If
+        creator.GetType().GetField("stopped", Hidden).SetValue(creator, True)
+        Dim gate As Object = creator.GetType().GetField("lockobject", Hidden).GetValue(creator)
+        WaitThen(Function()
+                     If Not Threading.Monitor.TryEnter(gate) Then Return False
+                     Threading.Monitor.Exit(gate)
+                     Return True
+                 End Function, action)
+    End Sub
+
+    ''' <summary>
+    ''' Opens folder in an open file dialog, adds the names that its filter lists there to names, and
+    ''' cancels.
+    ''' </summary>
+    Public Shared Function List(folder As String, names As List(Of String)) As Action(Of Form)
+        Return Sub(f)
+                   Dim dialog As Object = f.GetType().GetField("owner", Hidden).GetValue(f)
+                   Dim view As ListView = GetType(FileDialog).GetField("mwfFileView", Hidden).GetValue(dialog)
+                   OpenName(dialog, folder, Sub() WaitThen(Function() view.Items.Count > 0,
+                                                           Sub()
+                                                               names.AddRange(view.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                                                               WhenStill(dialog, Sub() f.DialogResult = DialogResult.Cancel)
+                                                           End Sub))
                End Sub
     End Function
 
