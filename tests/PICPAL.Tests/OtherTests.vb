@@ -128,7 +128,7 @@ Public Class OtherTests
             Ui.Click(App.MenuItem(form, "openfoldermenuitem"))
             form.txtOutputFolder.Text = "PhotosOut"
             form.btnOpenFolder.PerformClick()
-            Assert.Equal({"Folders", "PhotosOut"}, Launcher.Opened(log, 2))
+            Assert.Equal({"Folders", "PhotosOut"}, Launcher.Opened(log, 2).OrderBy(Function(t) t))
             App.Close(form)
         Finally
             Environment.CurrentDirectory = current
