@@ -126,8 +126,9 @@ Partial Public Class MainForm
 
         'enumerate through each entry in string array & store
         'the related files in ArrayList object
+        Dim aryAll() As FileInfo = di.GetFiles()
         For Each sFilter As String In strFilter
-            aryFi.AddRange(Array.FindAll(di.GetFiles(), Function(fi) "*" & fi.Extension.ToLowerInvariant() = sFilter))
+            aryFi.AddRange(Array.FindAll(aryAll, Function(fi) "*" & fi.Extension.ToLowerInvariant() = sFilter))
         Next
 
         'create a string array to retun the value

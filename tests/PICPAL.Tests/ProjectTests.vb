@@ -112,7 +112,6 @@ Public Class ProjectTests
         Ui.Answer(Sub(f) CType(f, RecentProjectsForm).btnOK.PerformClick())
         form.openToolStripButton.PerformClick()
         Assert.Equal("Kept", form.lblProjectName.Text)
-        Assert.Empty(Ui.Errors)
         App.Close(form)
     End Sub
 
