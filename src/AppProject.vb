@@ -114,12 +114,12 @@ Public Class AppProject
         ' Nothing.
         Dim prj As Project = Nothing
         Dim oStream As StreamReader = Nothing
+        Dim customCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
 
         Try
             If (File.Exists(sPath)) Then
                 'Open project file and deserilize it
                 oStream = New StreamReader(sPath)
-                Dim customCulture As CultureInfo
                 Dim oReader As New Xml.Serialization.XmlSerializer(GetType(Project))
                 customCulture = Thread.CurrentThread.CurrentCulture
                 Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
@@ -134,13 +134,13 @@ Public Class AppProject
                 ' The stored name is replaced by the real file name, so a renamed .cpr file still
                 ' points at itself.
                 prj.ProjectFileName = Path.GetFileName(sPath)
-                Thread.CurrentThread.CurrentCulture = customCulture
             End If
 
         Catch ex As Exception
             'Something wrong with the xml file, so it can not be deserilized.
             prj = Nothing
         Finally
+            Thread.CurrentThread.CurrentCulture = customCulture
             If (oStream IsNot Nothing) Then
                 oStream.Close()
                 oStream.Dispose()
@@ -157,21 +157,23 @@ Public Class AppProject
     ''' <returns>True if project is saved successfully, False otherwise.</returns>
     Public Shared Function SaveToXML(ByRef prj As Project, ByVal sPath As String) As Boolean
         Dim bRetVal As Boolean = False
+        Dim customCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
         Try
-            Dim customCulture As CultureInfo
             ' An existing file at sPath is overwritten, and any failure from here on returns
             ' False.
-            Dim oStream As New StreamWriter(sPath)
-            Dim oWriter As New Xml.Serialization.XmlSerializer(GetType(Project))
-            customCulture = Thread.CurrentThread.CurrentCulture
-            Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
-            oWriter.Serialize(oStream, prj)
-            Thread.CurrentThread.CurrentCulture = customCulture
-            oStream.Close()
+            Using oStream As New StreamWriter(sPath)
+                Dim oWriter As New Xml.Serialization.XmlSerializer(GetType(Project))
+                customCulture = Thread.CurrentThread.CurrentCulture
+                Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+                oWriter.Serialize(oStream, prj)
+                oStream.Close()
+            End Using
 
             bRetVal = True
         Catch ex As Exception
             bRetVal = False
+        Finally
+            Thread.CurrentThread.CurrentCulture = customCulture
         End Try
         Return bRetVal
 

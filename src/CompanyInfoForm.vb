@@ -109,6 +109,14 @@ Public Class CompanyInfoForm
             End If
         Next
 
+        ' The logo is copied before anything is changed, so a failed copy keeps the form open and
+        ' the company as it was.
+        Dim sImageName As String = ""
+        If lblImageName.Text.Length > 0 Then
+            sImageName = CopyCompanyImage(lblImageName.Text)
+            If sImageName = "" Then Exit Sub
+        End If
+
         If companyInfoIndex >= 0 Then
             frmMain.m_AppSettings.m_Settings.Companies(companyInfoIndex).CompanyName = txtCompanyName.Text
             frmMain.m_AppSettings.m_Settings.Companies(companyInfoIndex).Information = txtInformation.Text
@@ -125,7 +133,7 @@ Public Class CompanyInfoForm
             End If
 
             If lblImageName.Text.Length > 0 Then
-                frmMain.m_AppSettings.m_Settings.Companies(companyInfoIndex).ImageName = CopyCompanyImage(lblImageName.Text)
+                frmMain.m_AppSettings.m_Settings.Companies(companyInfoIndex).ImageName = sImageName
             Else
                 frmMain.m_AppSettings.m_Settings.Companies(companyInfoIndex).ImageName = ""
             End If
@@ -138,7 +146,7 @@ Public Class CompanyInfoForm
             company.ShortCode = txtShortCode.Text
 
             If lblImageName.Text.Length > 0 Then
-                company.ImageName = CopyCompanyImage(lblImageName.Text)
+                company.ImageName = sImageName
             Else
                 company.ImageName = ""
             End If
@@ -175,10 +183,20 @@ Public Class CompanyInfoForm
             File.Copy(sSelPath, sDestPath)
 
             Return sDestPath
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Failed to copy the logo file. Error:" & ex.Message, "PicPal")
             Return ""
         End Try
     End Function
+
+    Private Sub CompanyInfo_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        ' Image.FromFile keeps the logo file open until the image is disposed.
+        Dim img As Image = picImage.Image
+        picImage.Image = Nothing
+        If (img IsNot Nothing) Then
+            img.Dispose()
+        End If
+    End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel

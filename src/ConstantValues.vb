@@ -38,13 +38,13 @@ Public Class ConstantValues
 
     Public Shared Function GetUserAppDataPathWithoutVersion(ByVal sUserAppPath As String) As String
         Dim sTmp As String = sUserAppPath
-        sTmp = sTmp.Trim("\"c)
+        sTmp = sTmp.TrimEnd("\"c)
         sTmp = sTmp.Remove(sTmp.LastIndexOf("\"c))
         Return sTmp
     End Function
     Public Shared Function GetMyDocumentsPath() As String
         Dim sTmp As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-        sTmp = sTmp.Trim("\"c)
+        sTmp = sTmp.TrimEnd("\"c)
         sTmp += "\TalraRel"
         Return sTmp
 
@@ -65,13 +65,12 @@ Public Class ConstantValues
         Dim img As Image = Nothing
         ' A missing file returns Nothing instead of throwing.
         If File.Exists(filePath) Then
-            Dim fileStream As New FileStream(filePath, FileMode.Open, FileAccess.Read)
-            Using fileStream
-                ' The last argument asks GDI+ to validate the image data as it loads.
-                img = Image.FromStream(fileStream, False, True)
-                NormalizeOrientation(img)
-                fileStream.Dispose()
-            End Using
+            ' The image reads from its stream for as long as it lives, so the stream is a copy of
+            ' the file in memory that stays open with it; the file itself is not held.
+            Dim fileStream As New MemoryStream(File.ReadAllBytes(filePath))
+            ' The last argument asks GDI+ to validate the image data as it loads.
+            img = Image.FromStream(fileStream, False, True)
+            NormalizeOrientation(img)
         End If
         Return img
     End Function

@@ -107,9 +107,9 @@ Public Class ConvertForm
     Private Function GetSizeString(ByVal filesize As Long) As String
         Dim s_Label As String = " bytes"
         If filesize > 1024 Then
-            filesize = filesize / 1024 + IIf(filesize Mod 1024 > 512, 1, 0)
+            filesize = filesize \ 1024 + IIf(filesize Mod 1024 > 512, 1, 0)
             If filesize > 1024 Then
-                filesize = filesize / 1024 + IIf(filesize Mod 1024 > 512, 1, 0)
+                filesize = filesize \ 1024 + IIf(filesize Mod 1024 > 512, 1, 0)
                 s_Label = " MB"
             Else
                 s_Label = " KB"
@@ -241,7 +241,7 @@ Public Class ConvertForm
                 If m_cOptions.b_CreateZip Then
                     sZipPath = m_cOptions.s_TargetFolder
                     sZipPath = sZipPath & "\" & sCommonPath & ".zip"
-                    CreateZipArchive(worker, nProg2, sZipPath, dicTargetFiles)
+                    If Not CreateZipArchive(worker, nProg2, sZipPath, dicTargetFiles) Then sZipPath = ""
                 End If
                 ' Reported even with zipping off, when nZip is 0.
                 worker.ReportProgress(nProg2 + nZip)
@@ -252,11 +252,11 @@ Public Class ConvertForm
             If (Not m_bCancelled) AndAlso m_cOptions.b_CreatePDF Then
                 sPDFPath = m_cOptions.s_TargetFolder
                 sPDFPath = sPDFPath & "\" & sCommonPath & ".pdf"
-                CreatePDF(worker, nProg2 + nZip, sPDFPath, dicTargetFiles)
+                If Not CreatePDF(worker, nProg2 + nZip, sPDFPath, dicTargetFiles) Then sPDFPath = ""
             End If
 
-            ' After a cancel, the zip and PDF paths are still empty and no size is listed for
-            ' them.
+            ' After a cancel or a failure, the zip and PDF paths are empty and no size is listed
+            ' for them.
             Dim lstSizes As List(Of String) = CalculateTargetSizes(dicTargetFiles, sZipPath, sPDFPath)
             UpdateLog(vbCrLf, "All done")
             For Each dataline As String In lstSizes
@@ -294,7 +294,7 @@ Public Class ConvertForm
             rect.X = 295
         End If
 
-        rect.Y = 40 + ((number - 1) / 2) * 195
+        rect.Y = 40 + ((number - 1) \ 2) * 195
         rect.Inflate(-10, -10)
         Dim rect2 As XRect = rect
         rect.Inflate(-5, -5)
@@ -398,6 +398,9 @@ Public Class ConvertForm
             If img IsNot Nothing Then
                 img.Dispose()
                 img = Nothing
+            End If
+            If imgResized IsNot Nothing Then
+                imgResized.Dispose()
             End If
 
         End Try
@@ -563,41 +566,42 @@ Public Class ConvertForm
             ' files advance 2 units each.
             Dim p As Double = 20 / listOfFiles.Count
             UpdateLog("Creating Zip Archive" & vbCrLf, "Creating Zip Archive")
-            Dim zipped As ICSharpCode.SharpZipLib.Zip.ZipOutputStream
-            zipped = New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(System.IO.File.Create(sTargetPath))
-            zipped.SetLevel(9) '0-9, 9 being the highest level of compression
-            ' VB array bounds are upper bounds, so this holds 4097 bytes. Read is given
-            ' buffer.Length, so all of it is used.
-            Dim buffer(4096) As Byte
-            Dim n As Integer = 1
-            For Each s_FullName As String In listOfFiles.Keys
-                If m_bCancelled Then
-                    Exit For
-                End If
-                Dim s_Name As String = IO.Path.GetFileName(s_FullName)
-                ' Entries use the bare file name, so the archive is flat. Every entry gets the
-                ' current time rather than the file's own.
-                Dim entry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(s_Name)
-                entry.DateTime = DateTime.Now
-                zipped.PutNextEntry(entry)
-                Dim fs As System.IO.FileStream = System.IO.File.OpenRead(s_FullName)
-                Dim sourceBytes As Integer = 0
-                sourceBytes = fs.Read(buffer, 0, buffer.Length)
-                While sourceBytes > 0
-                    zipped.Write(buffer, 0, sourceBytes)
-                    sourceBytes = fs.Read(buffer, 0, buffer.Length)
-                End While
-                fs.Close()
+            Using zipped As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(System.IO.File.Create(sTargetPath))
+                zipped.SetLevel(9) '0-9, 9 being the highest level of compression
+                ' VB array bounds are upper bounds, so this holds 4097 bytes. Read is given
+                ' buffer.Length, so all of it is used.
+                Dim buffer(4096) As Byte
+                Dim n As Integer = 1
+                For Each s_FullName As String In listOfFiles.Keys
+                    If m_bCancelled Then
+                        Exit For
+                    End If
+                    Dim s_Name As String = IO.Path.GetFileName(s_FullName)
+                    ' Entries use the bare file name, so the archive is flat. Every entry gets the
+                    ' current time rather than the file's own.
+                    Dim entry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(s_Name)
+                    entry.DateTime = DateTime.Now
+                    zipped.PutNextEntry(entry)
+                    Using fs As System.IO.FileStream = System.IO.File.OpenRead(s_FullName)
+                        Dim sourceBytes As Integer = 0
+                        sourceBytes = fs.Read(buffer, 0, buffer.Length)
+                        While sourceBytes > 0
+                            zipped.Write(buffer, 0, sourceBytes)
+                            sourceBytes = fs.Read(buffer, 0, buffer.Length)
+                        End While
+                        fs.Close()
+                    End Using
 
-                worker.ReportProgress(nPrev + (p * n))
-                n = n + 1
+                    worker.ReportProgress(nPrev + (p * n))
+                    n = n + 1
 
 
-            Next
+                Next
 
-            ' Cancelling mid-loop still finishes the archive with the entries written so far.
-            zipped.Finish()
-            zipped.Close()
+                ' Cancelling mid-loop still finishes the archive with the entries written so far.
+                zipped.Finish()
+                zipped.Close()
+            End Using
 
         Catch ex As Exception
             UpdateLog("Failed to create ZIP Archive.", "")
@@ -889,6 +893,7 @@ Public Class ConvertForm
         Catch ex As Exception
             LoggingHandler.LogError("Failed ProcessImage, file: " & sPath & ", Error: " & ex.Message, _
                                         frmMain.m_AppSettings.m_Settings.LogFilePath)
+            If img IsNot Nothing Then img.Dispose()
         End Try
 
     End Sub
@@ -1075,9 +1080,10 @@ Public Class ConvertForm
         Dim tf As New PdfSharp.Drawing.Layout.XTextFormatter(gfx)
         If Not maxsize.Width = 2 Then
             If rect.Width > maxsize.Width Then
-                ' Shrinks the box to the widest value plus 5 and moves it right. With a 190-wide
-                ' box and a 100-wide value, X moves 95 and the width becomes 105.
-                rect.X = rect.X + (rect.Width - maxsize.Width + 5)
+                ' Shrinks the box to the widest value plus 5 and moves it right, keeping its right
+                ' edge. With a 190-wide box and a 100-wide value, X moves 85 and the width becomes
+                ' 105.
+                rect.X = rect.X + (rect.Width - maxsize.Width - 5)
                 rect.Width = rect.Width - (rect.Width - maxsize.Width - 5)
             End If
         End If
@@ -1127,17 +1133,16 @@ Public Class ConvertForm
         Dim img As XImage = XImage.FromFile(sPath)
         Dim n_Width As Double = img.PixelWidth
         Dim n_Height As Double = img.PixelHeight
-        ' Scaled to the box width first; height is checked only when the width already fits. A 200
-        ' x 100 logo in 65 x 50 becomes 65 x 32.5, and a 40 x 100 one becomes 20 x 50.
+        ' Scaled to the box width first, then to its height if still too tall. A 200 x 100 logo in
+        ' 65 x 50 becomes 65 x 32.5, a 40 x 100 one becomes 20 x 50, and a 100 x 200 one 25 x 50.
         If n_Width > rect.Width Then
             n_Width = rect.Width
             n_Height = n_Width * (img.PixelHeight / img.PixelWidth)
 
-        Else
-            If n_Height > rect.Height Then
-                n_Height = rect.Height
-                n_Width = n_Height * (img.PixelWidth / img.PixelHeight)
-            End If
+        End If
+        If n_Height > rect.Height Then
+            n_Height = rect.Height
+            n_Width = n_Height * (img.PixelWidth / img.PixelHeight)
         End If
 
         gfx.DrawImage(img, rect.X, rect.Y, n_Width, n_Height)
@@ -1189,38 +1194,39 @@ Public Class ConvertForm
             Dim p As Double = 20 / listOfFiles.Count
             UpdateLog("Creating Zip Archive" & vbCrLf, "Creating Zip Archive")
 
-            Dim zipped As ICSharpCode.SharpZipLib.Zip.ZipOutputStream
-            zipped = New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(System.IO.File.Create(sTargetPath))
-            zipped.SetLevel(9) '0-9, 9 being the highest level of compression
-            Dim buffer(4096) As Byte
-            Dim n As Integer = 1
-            For Each s_FullName As String In listOfFiles.Keys
-                If m_bCancelled Then
-                    Exit For
-                End If
-                Dim s_Name As String = IO.Path.GetFileName(s_FullName)
-                Dim entry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(s_Name)
-                entry.DateTime = DateTime.Now
-                zipped.PutNextEntry(entry)
-                Dim fs As System.IO.FileStream = System.IO.File.OpenRead(s_FullName)
-                Dim sourceBytes As Integer = 0
-                sourceBytes = fs.Read(buffer, 0, buffer.Length)
-                While sourceBytes > 0
-                    zipped.Write(buffer, 0, sourceBytes)
-                    sourceBytes = fs.Read(buffer, 0, buffer.Length)
-                End While
-                fs.Close()
-                nDone = nDone + 1
-                ' With 20 steps in all and 4 files in the first folder, zipping moves progress
-                ' from 4 to 8 steps, that is from 20% to 40%.
-                worker.ReportProgress(nDone * 100 / nTotal)
-                n = n + 1
+            Using zipped As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(System.IO.File.Create(sTargetPath))
+                zipped.SetLevel(9) '0-9, 9 being the highest level of compression
+                Dim buffer(4096) As Byte
+                Dim n As Integer = 1
+                For Each s_FullName As String In listOfFiles.Keys
+                    If m_bCancelled Then
+                        Exit For
+                    End If
+                    Dim s_Name As String = IO.Path.GetFileName(s_FullName)
+                    Dim entry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(s_Name)
+                    entry.DateTime = DateTime.Now
+                    zipped.PutNextEntry(entry)
+                    Using fs As System.IO.FileStream = System.IO.File.OpenRead(s_FullName)
+                        Dim sourceBytes As Integer = 0
+                        sourceBytes = fs.Read(buffer, 0, buffer.Length)
+                        While sourceBytes > 0
+                            zipped.Write(buffer, 0, sourceBytes)
+                            sourceBytes = fs.Read(buffer, 0, buffer.Length)
+                        End While
+                        fs.Close()
+                    End Using
+                    nDone = nDone + 1
+                    ' With 20 steps in all and 4 files in the first folder, zipping moves progress
+                    ' from 4 to 8 steps, that is from 20% to 40%.
+                    worker.ReportProgress(nDone * 100 / nTotal)
+                    n = n + 1
 
 
-            Next
+                Next
 
-            zipped.Finish()
-            zipped.Close()
+                zipped.Finish()
+                zipped.Close()
+            End Using
 
         Catch ex As Exception
             UpdateLog("Failed to create ZIP Archive.", "")

@@ -86,7 +86,8 @@ Public Class CreateThumbnailsform
                     indexToremove.Add(i - 1)
                 End If
 
-                If frmMain.m_CurrentProject Is Nothing Then Exit For
+                ' Cancel stops the pass after the current file.
+                If frmMain.m_CurrentProject Is Nothing OrElse m_bCancelled Then Exit For
 
 
                 UpdateLog(sOriginalFile)

@@ -11,37 +11,33 @@ Public Class FileCompressor
 
     Public Shared Function Compress(ByVal inputFileName As String, ByVal outputFileName As String) As Boolean
         Try
-            Dim inFile As FileStream
-            Dim outFile As FileStream
-            Dim Compresser As ZipOutputStream
+            ' Both files are closed on the way out, also when a read or write fails.
+            Using inFile As FileStream = File.OpenRead(inputFileName), outFile As FileStream = File.Create(outputFileName)
+                Dim Compresser As New ZipOutputStream(outFile)
 
+                ' Level 9 is the strongest and slowest deflate setting.
+                Compresser.SetLevel(9)
 
-            inFile = File.OpenRead(inputFileName)
-            outFile = File.Create(outputFileName)
-            Compresser = New ZipOutputStream(outFile)
+                ' Entries carry only the file name, so folder structure is not kept in the archive.
+                Dim iNewEntry As New Zip.ZipEntry(Path.GetFileName(inputFileName))
+                Compresser.PutNextEntry(iNewEntry)
 
-            ' Level 9 is the strongest and slowest deflate setting.
-            Compresser.SetLevel(9)
+                ' A VB upper bound of 4096 gives a 4097-byte buffer. Only the cnt bytes actually
+                ' read are written on each pass.
+                Dim buffer(4096) As Byte
+                Dim cnt As Integer
 
-            ' Entries carry only the file name, so folder structure is not kept in the archive.
-            Dim iNewEntry As New Zip.ZipEntry(Path.GetFileName(inputFileName))
-            Compresser.PutNextEntry(iNewEntry)
+                While (inFile.Position < inFile.Length)
+                    cnt = inFile.Read(buffer, 0, buffer.Length)
+                    Compresser.Write(buffer, 0, cnt)
+                End While
 
-            ' A VB upper bound of 4096 gives a 4097-byte buffer. Only the cnt bytes actually read
-            ' are written on each pass.
-            Dim buffer(4096) As Byte
-            Dim cnt As Integer
-
-            While (inFile.Position < inFile.Length)
-                cnt = inFile.Read(buffer, 0, buffer.Length)
-                Compresser.Write(buffer, 0, cnt)
-            End While
-
-            ' Finish writes the zip central directory. Without it the archive cannot be opened.
-            Compresser.Finish()
-            Compresser.Close()
-            outFile.Close()
-            inFile.Close()
+                ' Finish writes the zip central directory. Without it the archive cannot be opened.
+                Compresser.Finish()
+                Compresser.Close()
+                outFile.Close()
+                inFile.Close()
+            End Using
             Return True
         Catch ex As Exception
             Return False
@@ -51,39 +47,38 @@ Public Class FileCompressor
 
     Public Shared Function Compress(ByVal inputFilenames As String(), ByVal outputFileName As String) As Boolean
         Try
-            Dim inFile As FileStream
-            Dim outFile As FileStream
-            Dim Compresser As ZipOutputStream
+            ' The archive and each input file are closed on the way out, also when one fails.
+            Using outFile As FileStream = File.Create(outputFileName)
+                Dim Compresser As New ZipOutputStream(outFile)
 
-            outFile = File.Create(outputFileName)
-            Compresser = New ZipOutputStream(outFile)
+                Compresser.SetLevel(9)
 
-            Compresser.SetLevel(9)
+                For Each iFileName As String In inputFilenames
+                    ' Missing files are skipped silently, and an empty list still produces an
+                    ' archive with no entries.
+                    If File.Exists(iFileName) Then
+                        Using inFile As FileStream = File.OpenRead(iFileName)
+                            Dim iNewEntry As New Zip.ZipEntry(Path.GetFileName(iFileName))
+                            Compresser.PutNextEntry(iNewEntry)
 
-            For Each iFileName As String In inputFilenames
-                ' Missing files are skipped silently, and an empty list still produces an archive
-                ' with no entries.
-                If File.Exists(iFileName) Then
-                    inFile = File.OpenRead(iFileName)
-                    Dim iNewEntry As New Zip.ZipEntry(Path.GetFileName(iFileName))
-                    Compresser.PutNextEntry(iNewEntry)
+                            Dim buffer(4096) As Byte
+                            Dim cnt As Integer
 
-                    Dim buffer(4096) As Byte
-                    Dim cnt As Integer
+                            While (inFile.Position < inFile.Length)
+                                cnt = inFile.Read(buffer, 0, buffer.Length)
+                                Compresser.Write(buffer, 0, cnt)
+                            End While
+                            inFile.Close()
+                        End Using
+                    End If
 
-                    While (inFile.Position < inFile.Length)
-                        cnt = inFile.Read(buffer, 0, buffer.Length)
-                        Compresser.Write(buffer, 0, cnt)
-                    End While
-                    inFile.Close()
-                End If
+                Next
 
-            Next
+                Compresser.Finish()
+                Compresser.Close()
+                outFile.Close()
+            End Using
 
-            Compresser.Finish()
-            Compresser.Close()
-            outFile.Close()
-         
             Return True
         Catch ex As Exception
             Return False

@@ -272,6 +272,8 @@ Public Class ImportForm
     ''' The worker reads only the fields copied below, never the controls.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnScan.Click
+        ' A click while an import runs is ignored.
+        If BackgroundWorker1.IsBusy Then Exit Sub
         If txtFolderImport.Text = "" Then
 
             MessageBox.Show("Please select Import Pictures folder.", "PicPal")
@@ -292,6 +294,7 @@ Public Class ImportForm
 
         ' reset the cancel status
         m_bCancelled = False
+        btnCancel.Text = "Cancel"
 
         Me.s_SourcePath = txtFolderImport.Text
         Me.s_TargetPath = txtFolder.Text

@@ -207,9 +207,13 @@ DragDropEffects.Move)
 
     Private Sub dgImages_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgImages.DragOver
 
-        ' Every drag over the grid is accepted as a move, because rows are only reordered within
-        ' this grid.
-        e.Effect = DragDropEffects.Move
+        ' Only a grid row is accepted, as a move, because rows are only reordered within this
+        ' grid. Files dragged in from elsewhere are refused.
+        If e.Data.GetDataPresent(GetType(DataGridViewRow)) Then
+            e.Effect = DragDropEffects.Move
+        Else
+            e.Effect = DragDropEffects.None
+        End If
     End Sub
     Private Sub dgImages_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgImages.DragDrop
         ' The mouse locations are relative to the screen, so they must be 
@@ -259,6 +263,8 @@ DragDropEffects.Move)
             node.ImageIndex = 0
             node.SelectedImageIndex = 0
         Else
+            ' When a note is selected, the new master goes beside it, under the note's master.
+            If SelNode.ImageIndex <> 0 Then SelNode = SelNode.Parent
             For Each n As TreeNode In SelNode.Nodes
                 If n.Text.ToUpperInvariant = txtMasterMacro.Text.ToUpperInvariant Then
                     MessageBox.Show("A Master Macro with same name already exists. Please enter a different name", "PicPal")
@@ -419,9 +425,9 @@ DragDropEffects.Move)
     ''' </summary>
     Private Sub btnUse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUse.Click
         Dim SelNode As TreeNode = TreeView_Notes.SelectedNode
-        Dim sNote As String = SelNode.Tag
         Dim nMaxExceededCount As Integer = 0
         If Not IsNothing(SelNode) Then
+            Dim sNote As String = SelNode.Tag
             If SelNode.ImageIndex = 1 Then
                 Dim selCells As DataGridViewSelectedCellCollection = dgImages.SelectedCells
                 If selCells.Count > 0 Then
@@ -591,7 +597,7 @@ DragDropEffects.Move)
                     ' the loop appends a counter until the name is free, so no two exported files
                     ' share a name.
                     While fdet.ContainsKey(fd.sTargetFileName)
-                        fd.sTargetFileName = sFileName & "_" & nDup.ToString & ".JPG"
+                        fd.sTargetFileName = Path.GetFileNameWithoutExtension(sFileName) & "_" & nDup.ToString & ".JPG"
                         nDup = nDup + 1
                     End While
                     ' An empty description cell is exported as an empty string rather than
@@ -706,9 +712,9 @@ DragDropEffects.Move)
     End Sub
 
     Private Sub WriteMacroTree()
-        ' The settings list is cleared first so that each save holds only the current tree, with
-        ' no copies of earlier entries.
-        m_AppSettings.m_Settings.MacroNotes.Clear()
+        ' The settings list is replaced first so that each save holds only the current tree, with
+        ' no copies of earlier entries, even when the settings had no list.
+        m_AppSettings.m_Settings.MacroNotes = New List(Of MasterMacroNote)
         Dim pNode As TreeNode
         For n As Integer = 0 To TreeView_Notes.Nodes.Count - 1
             pNode = TreeView_Notes.Nodes(n)

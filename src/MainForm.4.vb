@@ -715,6 +715,8 @@ Partial Public Class MainForm
                     End If
                     line = file.ReadLine()
                 End While
+            Else
+                Throw New InvalidDataException("The header needs the columns Master Macro Level 1 to 4, Note and Description.")
             End If
             file.Close()
             MessageBox.Show("Imported file successfully!", "PicPal")
@@ -814,19 +816,20 @@ Partial Public Class MainForm
             Dim strFilePath As String = dialog.FileName
             WriteMacroTree()
             Try
-                Dim file As TextWriter = New StreamWriter(strFilePath)
-                ' Add header
-                Dim line As String = ""
-                ' These names match what ParseHeader requires, so an exported file can be imported
-                ' again.
-                file.WriteLine("Master Macro Level 1,Master Macro Level 2,Master Macro Level 3,Master Macro Level 4,Note,Description")
-                For Each MacroNote As MasterMacroNote In m_AppSettings.m_Settings.MacroNotes
-                    ' The master row puts the name in the first column and leaves the other five
-                    ' empty.
-                    file.WriteLine(ToFileStr(MacroNote.Name) & ",,,,,")
-                    WriteMacroNoteToFile(MacroNote, file, MacroNote.Name, ",,,,,")
-                Next
-                file.Close()
+                Using file As TextWriter = New StreamWriter(strFilePath)
+                    ' Add header
+                    Dim line As String = ""
+                    ' These names match what ParseHeader requires, so an exported file can be
+                    ' imported again.
+                    file.WriteLine("Master Macro Level 1,Master Macro Level 2,Master Macro Level 3,Master Macro Level 4,Note,Description")
+                    For Each MacroNote As MasterMacroNote In m_AppSettings.m_Settings.MacroNotes
+                        ' The master row puts the name in the first column and leaves the other
+                        ' five empty.
+                        file.WriteLine(ToFileStr(MacroNote.Name) & ",,,,,")
+                        WriteMacroNoteToFile(MacroNote, file, MacroNote.Name, ",,,,,")
+                    Next
+                    file.Close()
+                End Using
                 MessageBox.Show("Exported file successfully!", "PicPal")
             Catch ex As Exception
                 MessageBox.Show("Failed to save file. Error:" & ex.Message, "PicPal")

@@ -56,9 +56,9 @@ Public Class UserInfo
             sDirSave = sDirSave.Substring(0, sDirSave.LastIndexOf("\"))
             sDirSave = sDirSave.Substring(sDirSave.IndexOf("\") + 1)
 
-            ' FirstName acts as the marker that details were saved. Without it every field keeps
-            ' its current value and True is still returned.
-            If Registry.CurrentUser.OpenSubKey(sDirSave).GetValue("FirstName") <> Nothing Then
+            ' FirstName acts as the marker that details were saved, even when it is empty. Without
+            ' it every field keeps its current value and True is still returned.
+            If Registry.CurrentUser.OpenSubKey(sDirSave).GetValue("FirstName") IsNot Nothing Then
                 sFirstName = Registry.CurrentUser.CreateSubKey(sDirSave).GetValue("FirstName")
                 sLastName = Registry.CurrentUser.CreateSubKey(sDirSave).GetValue("LastName")
                 sAddress = Registry.CurrentUser.CreateSubKey(sDirSave).GetValue("Address")

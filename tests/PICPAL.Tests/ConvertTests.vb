@@ -41,6 +41,25 @@ Public Class ConvertTests
 
         Assert.Equal({"a.jpg", "B.JPG"}, form.m_CurrentProject.m_Project.FileEntry.Select(Function(f) f.FileName))
         Assert.Equal(2, Project.LoadFromFile(Path.Combine(root, "Projects", "Folder", "Folder.cpr")).FileEntry.Count)
+
+        ' Cancel on the thumbnail window stops its pass, so the later photos get no thumbnail.
+        Dim burst As String = Path.Combine(root, "Burst")
+        For i As Integer = 1 To 30
+            Photos.Make(burst, "b" & i & ".jpg", 64, 48)
+        Next
+        Dim cancel As EventHandler = Nothing
+        cancel = Sub()
+                     Dim thumbnails As CreateThumbnailsform = Application.OpenForms.OfType(Of CreateThumbnailsform)().FirstOrDefault()
+                     If thumbnails Is Nothing Then Return
+                     RemoveHandler Application.Idle, cancel
+                     thumbnails.btnCancel.PerformClick()
+                 End Sub
+        AddHandler Application.Idle, cancel
+        Ui.Answer(Ui.Pick(burst))
+        form.btnAddFolder.PerformClick()
+        RemoveHandler Application.Idle, cancel
+        Assert.Equal(32, form.dgImages.Rows.Count)
+        Assert.InRange(form.dgImages.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Cells(1).Value IsNot Nothing), 0, 20)
         App.Close(form)
     End Sub
 

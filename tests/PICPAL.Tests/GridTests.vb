@@ -71,6 +71,12 @@ Public Class GridTests
 
         Assert.Equal({"b", "c", "a"}, Names(form))
         Assert.Equal({"b.jpg", "c.jpg", "a.jpg"}, form.m_CurrentProject.m_Project.FileEntry.Select(Function(f) f.FileName))
+
+        ' Files dragged in from outside are refused, and nothing moves.
+        Dim files As New DragEventArgs(New DataObject(DataFormats.FileDrop, {"x.jpg"}), 0, drop.X, drop.Y, DragDropEffects.Copy Or DragDropEffects.Move, DragDropEffects.None)
+        Ui.Raise(grid, "OnDragOver", files)
+        Ui.Raise(grid, "OnDragDrop", files)
+        Assert.Equal({"b", "c", "a"}, Names(form))
         App.Close(form)
     End Sub
 

@@ -71,6 +71,7 @@ Public Class NotesTests
         AddMaster(form, Node(form, "Roof"), "asphalt")
         AddMaster(form, Node(form, "Roof", "Asphalt", "Wind"), "Gusts")
         AddMaster(form, Node(form, "Roof", "Asphalt", "Wind", "Gusts"), "Deeper")
+        AddMaster(form, Node(form, "Roof", "Asphalt", "Hail", "Skylight"), "Gutters")
 
         Assert.Equal({"A Master Macro with same name already exists. Please enter a different name", "Master Macro can be added only upto 4 levels!"}, Ui.Messages)
         Assert.Equal({"Roof", "Siding"}, form.TreeView_Notes.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
@@ -79,6 +80,8 @@ Public Class NotesTests
         Assert.Equal(0, gusts.ImageIndex)
         Assert.Equal(0, gusts.Nodes.Count)
         Assert.Same(gusts, Node(form, "Roof", "Asphalt", "Wind").Nodes(0))
+        ' With a note selected, the master goes beside the note.
+        Assert.Equal(0, Node(form, "Roof", "Asphalt", "Hail", "Gutters").ImageIndex)
         App.Close(form)
     End Sub
 

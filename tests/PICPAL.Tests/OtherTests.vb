@@ -3,24 +3,38 @@ Imports PICPAL
 Public Class OtherTests
 
     ''' <summary>
-    ''' Opens Separate Photos by Date/Time from the main form, picks the camera and destination
-    ''' folders, and starts once the scan has counted the photos. Returns what the scan showed.
+    ''' Opens Separate Photos by Date/Time from the main form and picks the camera folder. Once the
+    ''' scan has counted the photos, each run in turn picks its destination and clicks Start twice;
+    ''' the next waits for it to end. Returns what the scan showed.
     ''' </summary>
-    Private Function Separate(form As MainForm, camera As String, destination As String, move As Boolean) As String
+    Private Function Separate(form As MainForm, camera As String, ParamArray runs As (Destination As String, Move As Boolean)()) As String
         Dim scanned As String = Nothing
+        Dim import As ImportForm = Nothing
+        Dim run As Action(Of Integer) = Nothing
+        run = Sub(i)
+                  If i = runs.Length Then
+                      import.btnCancel.PerformClick()
+                      Return
+                  End If
+                  import.TabControl1.SelectedIndex = 0
+                  import.btnBrowse.PerformClick()
+                  import.rdMove.Checked = runs(i).Move
+                  import.btnScan.PerformClick()
+                  import.btnScan.PerformClick()
+                  Assert.Equal("Cancel", import.btnCancel.Text)
+                  Ui.WaitThen(Function() import.btnCancel.Text = "Close", Sub() run(i + 1))
+              End Sub
         Ui.Answer(Sub(f)
-                      Dim import As ImportForm = f
+                      import = f
                       import.btnImportFolder.PerformClick()
-                      import.btnBrowse.PerformClick()
-                      import.rdMove.Checked = move
                       import.numMinutes.Value = 60
                       Ui.WaitThen(Function() import.btnScan.Enabled,
                                   Sub()
                                       scanned = import.lblScan.Text
-                                      import.btnScan.PerformClick()
-                                      Ui.CloseWhenDone()(import)
+                                      run(0)
                                   End Sub)
-                  End Sub, Ui.Pick(camera), Ui.Pick(destination))
+                  End Sub, Ui.Pick(camera))
+        Ui.Answer(runs.Select(Function(r) Ui.Pick(r.Destination)).ToArray())
         form.btnManagePhotos.PerformClick()
         Return scanned
     End Function
@@ -36,7 +50,8 @@ Public Class OtherTests
         Dim form As MainForm = App.Open(root)
 
         Dim copied As String = Path.Combine(root, "Copied")
-        Assert.Equal("Scan complete - 3 images found.", Separate(form, camera, copied, False))
+        Dim again As String = Path.Combine(root, "Again")
+        Assert.Equal("Scan complete - 3 images found.", Separate(form, camera, (copied, False), (again, False)))
         Dim dated As String = Directory.GetDirectories(copied).Single()
         Assert.Matches("^\d{4}-\d\d-\d\d-\d\d-\d\d-\d\d$", Path.GetFileName(dated))
         ' The folders are numbered in the order the folder lists its files, which the file system decides.
@@ -44,9 +59,10 @@ Public Class OtherTests
         Assert.Equal({"c0.jpg c1.jpg", "c2.JPG"}, groups.OrderBy(Function(g) g))
         Assert.Equal({"1", "2"}, Directory.GetDirectories(dated).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
         Assert.Equal(3, Directory.GetFiles(camera).Length)
+        Assert.Equal(3, Directory.GetFiles(again, "*", SearchOption.AllDirectories).Length)
 
         Dim moved As String = Path.Combine(root, "Moved")
-        Separate(form, camera, moved, True)
+        Separate(form, camera, (moved, True))
         Assert.Empty(Directory.GetFiles(camera))
         Assert.Equal(3, Directory.GetFiles(moved, "*", SearchOption.AllDirectories).Length)
         App.Close(form)

@@ -97,8 +97,12 @@ Public Class ProjectTests
     <Fact>
     Public Sub AProjectThatFailsToLoadLeavesTheRecentListAndAnotherOpensAfterIt()
         Dim root As String = App.NewRoot()
-        Dim missing As String = Path.Combine(root, "Gone", "Gone.cpr")
-        Dim form As MainForm = App.Open(root, Sub(s) s.RecentProjects.Add(New ProjectLink With {.ProjectName = "Gone", .ProjectFilePath = missing}), "Kept")
+        Dim broken As String = Path.Combine(root, "Broken", "Broken.cpr")
+        Directory.CreateDirectory(Path.GetDirectoryName(broken))
+        File.WriteAllText(broken, "<Project><FileEntry>")
+        Dim culture As Globalization.CultureInfo = Globalization.CultureInfo.CurrentCulture
+        Globalization.CultureInfo.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim form As MainForm = App.Open(root, Sub(s) s.RecentProjects.Add(New ProjectLink With {.ProjectName = "Broken", .ProjectFilePath = broken}), "Kept")
         Ui.Answer(Sub(f)
                       Dim dialog As RecentProjectsForm = f
                       dialog.lstProjects.Items(1).Selected = True
@@ -109,6 +113,9 @@ Public Class ProjectTests
         Assert.Equal("Failed to open project, the project may have been removed from the Projects folder.", Ui.Messages.Single())
         Assert.Equal({"Kept"}, form.m_AppSettings.m_Settings.RecentProjects.Select(Function(l) l.ProjectName))
         Assert.Null(form.m_CurrentProject)
+        ' The failed load leaves the user's culture in place.
+        Assert.Equal("de-DE", Globalization.CultureInfo.CurrentCulture.Name)
+        Globalization.CultureInfo.CurrentCulture = culture
         Ui.Answer(Sub(f) CType(f, RecentProjectsForm).btnOK.PerformClick())
         form.openToolStripButton.PerformClick()
         Assert.Equal("Kept", form.lblProjectName.Text)

@@ -35,6 +35,7 @@ Public Class SettingsTests
     Public Sub CompaniesAreAddedEditedAndRemovedWithTheirLogo()
         Dim root As String = App.NewRoot()
         Dim logo As String = Photos.Make(root, "logo.jpg", 120, 60)
+        Dim gone As String = Photos.Make(root, "gone.jpg", 120, 60)
         Dim form As MainForm = App.Open(root)
         Dim companies As List(Of CompanyInfo) = form.m_AppSettings.m_Settings.Companies
         Dim settings As SettingsForm = Nothing
@@ -60,8 +61,13 @@ Public Class SettingsTests
                       company.txtShortCode.Text = "acme"
                       company.txtCompanyName.Text = "Other"
                       company.btnSave.PerformClick()
+                      ' A logo that can no longer be copied keeps the form open and adds no company.
+                      company.txtShortCode.Text = "OTH"
+                      company.btnChooseImage.PerformClick()
+                      File.Delete(gone)
+                      company.btnSave.PerformClick()
                       Ui.Find(Of Button)(company, "btnCancel").PerformClick()
-                  End Sub,
+                  End Sub, Ui.Pick(gone),
                   Sub(f)
                       Dim company As CompanyInfoForm = f
                       company.txtCompanyName.Text = "Acme Claims"
@@ -69,7 +75,8 @@ Public Class SettingsTests
                   End Sub)
         Ui.Click(App.MenuItem(form, "settings_StripMenuItem"))
 
-        Assert.Equal({"Please enter Short Name", "Duplicate short name, please enter a different short name"}, Ui.Messages)
+        Assert.Equal({"Please enter Short Name", "Duplicate short name, please enter a different short name"}, Ui.Messages.Take(2))
+        Assert.StartsWith("Failed to copy the logo file.", Ui.Messages.Last())
         Dim acme As CompanyInfo = companies.Single()
         Assert.Equal("Acme Claims", acme.CompanyName)
         Assert.StartsWith(Path.Combine(Application.UserAppDataPath, "ImageFiles"), acme.ImageName)
