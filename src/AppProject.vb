@@ -121,7 +121,6 @@ Public Class AppProject
                 'Open project file and deserilize it
                 oStream = New StreamReader(sPath)
                 Dim oReader As New Xml.Serialization.XmlSerializer(GetType(Project))
-                customCulture = Thread.CurrentThread.CurrentCulture
                 Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
                 Dim settings As New XmlReaderSettings
                 ' Without DTDs and with no resolver, the file cannot pull in external entities or
@@ -163,7 +162,6 @@ Public Class AppProject
             ' False.
             Using oStream As New StreamWriter(sPath)
                 Dim oWriter As New Xml.Serialization.XmlSerializer(GetType(Project))
-                customCulture = Thread.CurrentThread.CurrentCulture
                 Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
                 oWriter.Serialize(oStream, prj)
                 oStream.Close()

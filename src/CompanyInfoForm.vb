@@ -132,11 +132,7 @@ Public Class CompanyInfoForm
 
             End If
 
-            If lblImageName.Text.Length > 0 Then
-                frmMain.m_AppSettings.m_Settings.Companies(companyInfoIndex).ImageName = sImageName
-            Else
-                frmMain.m_AppSettings.m_Settings.Companies(companyInfoIndex).ImageName = ""
-            End If
+            frmMain.m_AppSettings.m_Settings.Companies(companyInfoIndex).ImageName = sImageName
 
         Else
 
@@ -145,11 +141,7 @@ Public Class CompanyInfoForm
             company.Information = txtInformation.Text
             company.ShortCode = txtShortCode.Text
 
-            If lblImageName.Text.Length > 0 Then
-                company.ImageName = sImageName
-            Else
-                company.ImageName = ""
-            End If
+            company.ImageName = sImageName
 
             frmMain.m_AppSettings.m_Settings.Companies.Add(company)
 
