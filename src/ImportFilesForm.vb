@@ -33,8 +33,8 @@ Public Class ImportFilesForm
             Handles BackgroundWorker1.DoWork
 
         Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
-        Dim sZip As String = "Copy File(s) ---" & vbCrLf
-        Dim sZipStar As String = "Copying files"
+        Dim sLog As String = "Copy File(s) ---" & vbCrLf
+        Dim sProgressMsg As String = "Copying files"
         Dim filelist As List(Of String) = New List(Of String)
 
         Try
@@ -47,7 +47,7 @@ Public Class ImportFilesForm
                 Directory.CreateDirectory(sTargetdir)
             End If
 
-            UpdateLog(sZip, sZipStar)
+            UpdateLog(sLog, sProgressMsg)
 
             If b_IsFolder Then
                 Dim file As String()
@@ -106,7 +106,7 @@ Public Class ImportFilesForm
                 frmMain.m_CurrentProject.AddFile(sFileName)
 
 
-                UpdateLog(sTarget & vbCrLf, sZipStar)
+                UpdateLog(sTarget & vbCrLf, sProgressMsg)
                 ' Example: with 4 files, progress goes 25, 50, 75, 100.
                 worker.ReportProgress((i * 100) / n_FilesCount)
 

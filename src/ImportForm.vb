@@ -23,11 +23,11 @@ Public Class ImportForm
         n_TotalFiles = 0
     End Sub
 
-    Private Sub ConvertForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub ImportForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
     End Sub
 
-    Private Sub ConvertForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub ImportForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
     End Sub
 
@@ -271,7 +271,7 @@ Public Class ImportForm
     ''' <summary>
     ''' The worker reads only the fields copied below, never the controls.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnScan.Click
+    Private Sub btnScan_Click(sender As Object, e As EventArgs) Handles btnScan.Click
         ' A click while an import runs is ignored.
         If BackgroundWorker1.IsBusy Then Exit Sub
         If txtFolderImport.Text = "" Then

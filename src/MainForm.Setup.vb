@@ -1,7 +1,4 @@
-Imports DrawArea
 Imports System.IO
-Imports WinCopies.WindowsAPICodePack
-Imports WinCopies.WindowsAPICodePack.Shell
 
 Imports PdfSharp.Pdf
 Imports PdfSharp.Drawing

@@ -16,7 +16,7 @@ Public Class SettingsForm
     ''' RefreshCombo has to run before RefreshSettings, because setting the default company's
     ''' SelectedIndex needs the combo items to be loaded already.
     ''' </summary>
-    Private Sub CompanyInfo_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
+    Private Sub SettingsForm_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
 
         ' populate the combobox of companies with what's in the companies.xml file
         RefreshCombo()
