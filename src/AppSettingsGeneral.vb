@@ -168,7 +168,7 @@ Partial Public Class AppSettings
     m_Settings.DefaultCreateZip = False
     m_Settings.DefaultCreatePDF = False
     ' DefaultPicturesPerPagePDF is assigned text, here "0".
-    m_Settings.DefaultPicturesPerPagePDF = CStr(0)
+    m_Settings.DefaultPicturesPerPagePDF = "0"
     m_Settings.DefaultAddFileNamestoPDF = False
     m_Settings.DefaultCompanyName = ""
     ' Logs go under the per-user application data path. Projects default to a folder beside the

@@ -82,7 +82,7 @@ Public Class ConstantValues
 
         If Array.IndexOf(image.PropertyIdList, ConstantValues.ExifOrientationTagId) > -1 Then
             ' Only the first byte of the tag value is read. Valid orientations 1 to 8 fit in it.
-            Dim orientation As Integer = CInt(image.GetPropertyItem(ConstantValues.ExifOrientationTagId).Value(0))
+            Dim orientation As Integer = image.GetPropertyItem(ConstantValues.ExifOrientationTagId).Value(0)
 
             ' Confine the orientation to its valid range
             If orientation >= 1 AndAlso orientation <= 8 Then

@@ -158,8 +158,6 @@ Public Class ConvertForm
 
         End If
         Dim fileItem As FileDetail
-        Dim nTotal As Integer = lst_ListofItems.Count * 100
-        Dim n_TotalFiles As Integer = lst_ListofItems.Count
         Dim dicTargetFiles As Dictionary(Of String, String)
         dicTargetFiles = New Dictionary(Of String, String)
 
@@ -170,7 +168,6 @@ Public Class ConvertForm
         Dim nFailed As Integer = 0
         Dim nProg2 As Integer = 100
         Dim nZip As Integer = 0
-        Dim nPDF As Integer = 0
         Dim nPercent As Double = 0
         worker.ReportProgress(0)
         Dim sLog As String = "Processing pictures ---" & vbCrLf & "Source Folder: " & m_cOptions.s_FolderPath & vbCrLf
@@ -191,7 +188,6 @@ Public Class ConvertForm
 
         If m_cOptions.b_CreatePDF Then
             nProg2 = nProg2 - 20
-            nPDF = 20
         End If
 
         nPercent = nProg2 / lst_ListofItems.Count
@@ -287,7 +283,6 @@ Public Class ConvertForm
     ''' </summary>
     Sub BeginBox(ByVal gfx As XGraphics, ByVal number As Integer, ByVal title As String, _
                  ByRef stateG As XGraphicsState)
-        Dim lgap As Integer = 15
         ' Each box is 200 unints high
         Dim rect As New XRect(0, 20, 300, 200)
         If number Mod 2 = 0 Then
@@ -296,10 +291,7 @@ Public Class ConvertForm
 
         rect.Y = 40 + ((number - 1) \ 2) * 195
         rect.Inflate(-10, -10)
-        Dim rect2 As XRect = rect
         rect.Inflate(-5, -5)
-
-        Dim font1 As New XFont("Verdana", 12, XFontStyle.Regular)
 
         rect.Inflate(-10, -5)
         rect.Y = rect.Y + 20
@@ -618,7 +610,6 @@ Public Class ConvertForm
         Dim gfx As XGraphics = Nothing
         Try
 
-            Dim gState As PdfSharp.Drawing.XGraphicsState = Nothing
             Dim p As Double = 20 / listOfFiles.Count
             Dim rect2, rect3 As XRect
             UpdateLog("Creating PDF" & vbCrLf, "Creating PDF")
@@ -652,7 +643,6 @@ Public Class ConvertForm
             Dim nIndex As Integer = 1
             Dim nWidth As Integer = 0
             Dim nHeight As Integer = 0
-            Dim nGapV As Integer = 0
             Dim nGapH As Integer = 0
             Dim fontbold3 As New XFont("Arial", 10, XFontStyle.Bold)
             Dim fontbold2 As New XFont("Arial", 9, XFontStyle.Italic)
@@ -700,7 +690,6 @@ Public Class ConvertForm
                     ' * 80) / 2 = 226.
                     nHeight = ipage.Height.Value - n_ImageStartPos - (n_Rows + 1) * n_VerticalGap
                     nHeight = nHeight / n_Rows
-                    nGapV = nHeight
 
                     nWidth = ipage.Width.Value - n_HorizontalGap * n_Cols
                     nWidth = nWidth / n_Cols
@@ -799,7 +788,6 @@ Public Class ConvertForm
         ' handler and ends the document rather than being skipped.
         Dim img As XImage = XImage.FromFile(sPath)
         Dim b_RotateImage As Boolean = False
-        Dim tmpY As Double = rect.Y
         Try
             'Spaces below image (2) top of image (2)
             Dim rect2 As XSize = CalculateDrawImageHeight(gfx, rect.Width, sDescription, font2)
@@ -841,20 +829,11 @@ Public Class ConvertForm
                 gfx.TranslateTransform(0, gfx.PageSize.Height)
                 gfx.RotateTransform(-90)
 
-                Dim rectImage As XRect = New XRect(ny, nx, nImageWidth, nAdjHeight)
-                Dim inset As New XSize(4, 4)
-                Dim color As XColor = XColor.FromArgb(57, 48, 139)
-                gfx.DrawImage(img, ny, nx, (nImageWidth), nAdjHeight)
+                gfx.DrawImage(img, ny, nx, nImageWidth, nAdjHeight)
                 gfx.RotateTransform(90)
                 gfx.TranslateTransform(0, -gfx.PageSize.Height)
 
             Else
-                ' Imageable coordinates
-                Dim rectImage As XRect = New XRect(rect.X, rect.Y, nImageWidth, nAdjHeight)
-                Dim thickness As Integer = 15
-                Dim inset As New XSize(4, 4)
-                Dim color As XColor = XColor.FromArgb(57, 48, 139)
-
                 'Actual image
                 Dim n1 As Double
                 n1 = rect.X
@@ -862,7 +841,7 @@ Public Class ConvertForm
                     ' Narrower pictures are centred: (226 - 199) / 2 = 13.5 points in.
                     n1 = rect.X + (rect.Width - nImageWidth) / 2
                 End If
-                gfx.DrawImage(img, n1, rect.Y, CDbl(nImageWidth), CDbl(nAdjHeight))
+                gfx.DrawImage(img, n1, rect.Y, nImageWidth, nAdjHeight)
             End If
 
             img.Dispose()
@@ -1191,13 +1170,11 @@ Public Class ConvertForm
                                        ByVal sTargetPath As String, ByVal listOfFiles As Dictionary(Of String, String)) As Boolean
 
         Try
-            Dim p As Double = 20 / listOfFiles.Count
             UpdateLog("Creating Zip Archive" & vbCrLf, "Creating Zip Archive")
 
             Using zipped As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(System.IO.File.Create(sTargetPath))
                 zipped.SetLevel(9) '0-9, 9 being the highest level of compression
                 Dim buffer(4096) As Byte
-                Dim n As Integer = 1
                 For Each s_FullName As String In listOfFiles.Keys
                     If m_bCancelled Then
                         Exit For
@@ -1219,7 +1196,6 @@ Public Class ConvertForm
                     ' With 20 steps in all and 4 files in the first folder, zipping moves progress
                     ' from 4 to 8 steps, that is from 20% to 40%.
                     worker.ReportProgress(nDone * 100 / nTotal)
-                    n = n + 1
 
 
                 Next
@@ -1257,7 +1233,6 @@ Public Class ConvertForm
         Dim nFailed As Integer = 0
         Dim nProg2 As Integer = 100
         Dim nZip As Integer = 0
-        Dim nPercent As Double = 0
         Dim nCheck As Integer
 
         worker.ReportProgress(0)
@@ -1285,7 +1260,6 @@ Public Class ConvertForm
             End If
 
             Dim nCounter As Integer = 0
-            Dim nToZip As Integer = 0
             For Each s_Folders As String In dicTargetFiles.Keys
                 ' A fresh dictionary is made per folder, and the previous folder's copies are
                 ' already deleted by now. Equal file names in different subfolders therefore do

@@ -69,10 +69,8 @@ Public Class ImportFilesForm
             ' added to the project in this order.
             filelist.Sort(New MyComparer())
 
-            Dim n_TotalWork As Integer = filelist.Count * 100
             Dim n_FilesCount As Integer = filelist.Count
             worker.ReportProgress(0)
-            Dim n_FileIndex As Integer = 1
             Dim sfile As String
             Dim sFileName As String
             Dim sNewName As String

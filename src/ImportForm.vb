@@ -78,21 +78,10 @@ Public Class ImportForm
             ' find all .jpg files in the folder
             Dim sResult() As String = MainForm.MultipleFileFilter(s_SourcePath)
 
-            Dim no_of_files As Integer
-
-            ' the total no of files to count & rename
-            ' used in the percentage counter by the progress bar
-            no_of_files = sResult.Count * 100
-
-            Dim total_files As Integer
-
-            total_files = sResult.Count
+            Dim total_files As Integer = sResult.Count
 
             Dim dicDirDateGroup As New Dictionary(Of DateTime, Integer)
             Dim sFileName As String
-
-
-            Dim currentFileCount As Integer = 0
 
             ' lets try and report progress
             worker.ReportProgress(0)
@@ -114,8 +103,6 @@ Public Class ImportForm
 
                 ' Photos are grouped by the file's last write time in local time.
                 Dim dtDateTime As Date = fi.LastWriteTime
-
-                Dim bCreateNewDir As Boolean = False
 
                 Dim iDirVal As Integer = -1
 
@@ -321,8 +308,6 @@ Public Class ImportForm
         For Each sFilter As String In sFilters
             al.AddRange(di.GetFiles(sFilter))
         Next
-
-        Dim didirs As IO.DirectoryInfo() = di.GetDirectories()
 
         Dim returnarray() As IO.FileInfo
         ReDim returnarray(al.Count - 1)

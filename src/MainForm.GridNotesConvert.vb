@@ -55,8 +55,7 @@ Partial Public Class MainForm
     ''' rename text is empty, for example "Claim" with chkSize1 gives "Claim_640x480".
     ''' </summary>
     Private Function GetCustomFileName() As String
-        Dim sFile As String = ""
-        sFile = txtReName.Text
+        Dim sFile As String = txtReName.Text
         If sFile.Length > 0 Then
             Dim strInValidChars As String = New String(System.IO.Path.GetInvalidPathChars) & New String(System.IO.Path.GetInvalidFileNameChars)
             Dim strField As Char
@@ -184,8 +183,7 @@ Partial Public Class MainForm
                 If Not dragBoxFromMouseDown.Contains(e.X, e.Y) Then
 
                     ' Proceed with the drag-and-drop, passing in the list item.                   
-                    Dim dropEffect As DragDropEffects = dgImages.DoDragDrop(dgImages.Rows(rowIndexFromMouseDown), _
-DragDropEffects.Move)
+                    dgImages.DoDragDrop(dgImages.Rows(rowIndexFromMouseDown), DragDropEffects.Move)
                 End If
             End If
         End If
@@ -446,7 +444,7 @@ DragDropEffects.Move)
                                 ' example "Roof damage." plus "Hail" gives "Roof damage. Hail".
                                 ' The result is cut to 500 characters, and the count decides which
                                 ' message is shown.
-                                sCellNote = strDesc.Trim.Trim().Trim(".") & ". " & sNote
+                                sCellNote = strDesc.Trim().Trim(".") & ". " & sNote
                                 If sCellNote.Length > 500 Then
                                     sCellNote = sCellNote.Substring(0, 500)
                                     nMaxExceededCount += 1

@@ -344,7 +344,6 @@ Partial Public Class MainForm
         m_CurrentProject.m_Project.OutputFolder = txtOutputFolder.Text
         ' ImageSize 0 means no size box is checked. Values 1 to 5 map to chkSize0 to chkSize4, and
         ' the first checked box wins. For example, only chkSize2 checked gives 3.
-        Dim newval As Integer = 0
         m_CurrentProject.m_Project.ImageSize = 0
         If (chkSize0.Checked) Then
             m_CurrentProject.m_Project.ImageSize = 1
@@ -412,8 +411,7 @@ Partial Public Class MainForm
             txtFolder.Text = m_CurrentProject.m_Project.ProjectFolder
             txtOutputFolder.Text = m_CurrentProject.m_Project.OutputFolder
 
-            Dim newsize As Integer = 0
-            newsize = m_CurrentProject.m_Project.ImageSize
+            Dim newsize As Integer = m_CurrentProject.m_Project.ImageSize
             Select Case newsize
                 ' 0, or any value outside 1 to 5, changes no size box, so the boxes keep whatever
                 ' state they had.
@@ -818,7 +816,6 @@ Partial Public Class MainForm
             Try
                 Using file As TextWriter = New StreamWriter(strFilePath)
                     ' Add header
-                    Dim line As String = ""
                     ' These names match what ParseHeader requires, so an exported file can be
                     ' imported again.
                     file.WriteLine("Master Macro Level 1,Master Macro Level 2,Master Macro Level 3,Master Macro Level 4,Note,Description")
