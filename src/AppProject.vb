@@ -91,8 +91,8 @@ Public Class AppProject
         proj.ProjectFolder = Path.Combine(sProjectsRootFolder, sProjectName)
         ' For example, root "C:\Projects" and name "Trip" give "C:\Projects\Trip\Trip.cpr", with
         ' photos under "C:\Projects\Trip\Files".
-        proj.ProjectFileName = sProjectName & ".cpr"
-        proj.ProjectFileFolderName = "Files"
+        proj.ProjectFileName = sProjectName & ConstantValues.ProjectExtension
+        proj.ProjectFileFolderName = ConstantValues.FilesFolderName
         proj.lastaccessTime = DateTime.Now
         proj.createdTime = DateTime.Now
 

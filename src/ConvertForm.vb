@@ -82,7 +82,7 @@ Public Class ConvertForm
 
     'Check file extensions
     Private Function MultipleFileFilter(ByVal dir As String) As String()
-        Dim types As String = "*.jpg,*.jpeg,*.gif,*.png"
+        Dim types As String = ConstantValues.ValidExtensions
         Dim ArrFilters As String() = types.Split(New [Char]() {","c})
         Dim arr As New ArrayList
 

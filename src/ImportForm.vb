@@ -300,7 +300,7 @@ Public Class ImportForm
     ''' Only the top folder is searched. An empty folder gives an empty array.
     ''' </summary>
     Private Function MultipleFileInfoFilter(ByVal dir As String) As IO.FileInfo()
-        Dim str As String = "*.jpg,*.jpeg,*.gif,*.png"
+        Dim str As String = ConstantValues.ValidExtensions
         Dim sFilters As String() = str.Split(","c)
         Dim al As New ArrayList
         Dim di As New IO.DirectoryInfo(dir)

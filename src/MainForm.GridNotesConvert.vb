@@ -109,7 +109,7 @@ Partial Public Class MainForm
     ''' </summary>
     Public Shared Function MultipleFileFilter(ByVal dir As String) As String()
 
-        Dim strFiles As String = "*.jpg,*.jpeg,*.gif,*.png"  ' Variable to hold the extensions to be filtered.
+        Dim strFiles As String = ConstantValues.ValidExtensions
         Dim strFilter() As String
         Dim aryFi As ArrayList
         Dim strReturn() As String

@@ -256,7 +256,7 @@ Partial Public Class MainForm
         ' C:\A\Out, opened from D:\B, gives output D:\B\Output. The result is saved right away.
         If (Not (m_CurrentProject.m_Project Is Nothing)) AndAlso (sDirPath.ToUpperInvariant() <> m_CurrentProject.m_Project.ProjectFolder.ToUpperInvariant()) Then
             If (m_CurrentProject.m_Project.OutputFolder.ToUpperInvariant().StartsWith(m_CurrentProject.m_Project.ProjectFolder.ToUpperInvariant())) Then
-                m_CurrentProject.m_Project.OutputFolder = Path.Combine(sDirPath, "Output")
+                m_CurrentProject.m_Project.OutputFolder = Path.Combine(sDirPath, ConstantValues.OutputFolderName)
             End If
             m_CurrentProject.m_Project.ProjectFolder = sDirPath
             AppProject.SaveToXML(m_CurrentProject.m_Project, m_CurrentProject.ProjectFilePath)
