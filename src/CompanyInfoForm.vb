@@ -29,6 +29,9 @@ Public Class CompanyInfoForm
                     picImage.Image = Image.FromFile(lblImageName.Text)
                 End If
             End With
+        Else
+            ' A new company starts with empty boxes and no logo.
+            EmptyBoxes()
         End If
     End Sub
 

@@ -44,6 +44,7 @@ Public Class SettingsTests
                       settings.TabControl1.SelectedTab = settings.TabPage3
                       Ui.Find(Of Button)(settings, "btnAdd").PerformClick()
                       Ui.Find(Of Button)(settings, "btnAdd").PerformClick()
+                      Ui.Find(Of Button)(settings, "btnAdd").PerformClick()
                       Ui.Find(Of ListView)(settings, "lstCompanies").Items(0).Selected = True
                       Ui.Find(Of Button)(settings, "btnEdit").PerformClick()
                       Ui.Find(Of Button)(settings, "btnCancel").PerformClick()
@@ -70,6 +71,12 @@ Public Class SettingsTests
                   End Sub, Ui.Pick(gone),
                   Sub(f)
                       Dim company As CompanyInfoForm = f
+                      company.txtShortCode.Text = "PLAIN"
+                      company.txtCompanyName.Text = "Plain Adjusters"
+                      company.btnSave.PerformClick()
+                  End Sub,
+                  Sub(f)
+                      Dim company As CompanyInfoForm = f
                       company.txtCompanyName.Text = "Acme Claims"
                       company.btnSave.PerformClick()
                   End Sub)
@@ -77,17 +84,22 @@ Public Class SettingsTests
 
         Assert.Equal({"Please enter Short Name", "Duplicate short name, please enter a different short name"}, Ui.Messages.Take(2))
         Assert.StartsWith("Failed to copy the logo file.", Ui.Messages.Last())
-        Dim acme As CompanyInfo = companies.Single()
+        Assert.Equal(3, Ui.Messages.Count)
+        Dim acme As CompanyInfo = companies(0)
         Assert.Equal("Acme Claims", acme.CompanyName)
         Assert.StartsWith(Path.Combine(Application.UserAppDataPath, "ImageFiles"), acme.ImageName)
         Assert.True(File.Exists(acme.ImageName))
-        Assert.Equal({"None", "ACME"}, form.cmbCompanyList.Items.Cast(Of Object).Select(Function(c) c.ToString()))
+        ' A company added without a logo is saved with an empty logo name.
+        Assert.Equal({"Plain Adjusters", ""}, {companies(1).CompanyName, companies(1).ImageName})
+        Assert.Equal({"None", "ACME", "PLAIN"}, form.cmbCompanyList.Items.Cast(Of Object).Select(Function(c) c.ToString()))
 
         Ui.Answer(Sub(f)
                       settings = f
                       settings.TabControl1.SelectedTab = settings.TabPage3
-                      Ui.Find(Of ListView)(settings, "lstCompanies").Items(0).Selected = True
-                      Ui.Find(Of Button)(settings, "btnRemove").PerformClick()
+                      For n As Integer = 1 To companies.Count
+                          Ui.Find(Of ListView)(settings, "lstCompanies").Items(0).Selected = True
+                          Ui.Find(Of Button)(settings, "btnRemove").PerformClick()
+                      Next
                       Ui.Find(Of Button)(settings, "btnCancel").PerformClick()
                   End Sub)
         Ui.Click(App.MenuItem(form, "settings_StripMenuItem"))
