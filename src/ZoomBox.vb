@@ -28,9 +28,7 @@ Public Class ZoomBox
             lblFileName.Text = Path.GetFileName(sPath)
             PictureBox1.Image = ConstantValues.ImageFromFile(sPath)
 
-            Dim x1 As Integer = System.Windows.Forms.Cursor.Position.X
-
-            x1 = x
+            Dim x1 As Integer = x
             Dim y As Integer
             y = System.Windows.Forms.Cursor.Position.Y
             Dim SCREEN_HEIGHT As Integer = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height
